@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenFolderMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmEndMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmUndoMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmAllSelectMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmRecycleMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExec As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExecConfMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExecRenameMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmVersionMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAllSelectCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmRecycleCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSelectChangeMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSelectChangeCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAllClearMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmAllClearCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents tssLblAllFile As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsmAdvancedSettingsMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tssLblSelectedFile As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tssProgressBar As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents tssLblMemo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lstFileData As Rename.ListView_EX2
+    Friend WithEvents chkAimai2 As System.Windows.Forms.CheckBox
+    Friend WithEvents tsmUndoCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmExecUndoMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents rbtChangeSelectedFile As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtChangeAllFile As System.Windows.Forms.RadioButton
+    Friend WithEvents txtSeqSample2 As Ralvolix.Common.Controls.HyperTextBox
+    Friend WithEvents chkSeqFresh As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFolderPass As Ralvolix.Common.Controls.HyperTextBox
+    Friend WithEvents tsmFullDeleteMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmFullDeleteCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripContainer1 As ToolStripContainer
+    Friend WithEvents Label1 As Label
+    Friend WithEvents cmbDeep As ComboBox
+    Friend WithEvents chkAddList As CheckBox
+    Friend WithEvents tsmOpnFolderTool As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+End Class
