@@ -4,7 +4,6 @@ Imports System.Text
 Imports System.Collections.Generic
 Imports System.Windows.Forms
 Imports System.IO
-Imports Ralvolix.Common
 Imports Rename.CCommon
 
 ''' <summary>

@@ -125,14 +125,14 @@ Partial Public Class frmMain
             ' hold dates and sort as DATETIME. Adding or reordering a column needs the matching
             ' entry here.
             .columnComparermodes = _
-                                        New Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE() {Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.STR, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.STR, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.STR, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.STR, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.DATETIME, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.DATETIME, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.DATETIME, _
-                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.STR}
+                                        New Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE() {Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_STRING, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_STRING, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_STRING, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_STRING, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_DATE, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_DATE, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_DATE, _
+                                                                                                    Ralvolix.Common.Controls.SortListView.SE_COMPARERMODE.TYPE_STRING}
 
             .ContextMenuStrip = Me.ContextMenuStrip1
             .SmallImageList = Me.ImageList

@@ -68,7 +68,7 @@ Partial Public Class frmMain
 
         Select Case tabControl.SelectedIndex
 
-            Case CCommon.GE_TAB_INDEX.ATTRIBUTE
+            Case CCommon.GE_TAB_INDEX.ATTRIBUTES
 
                 colChangeFilePath = New DataColumn
                 colBeforeCreateTime = New DataColumn
@@ -136,7 +136,7 @@ Partial Public Class frmMain
                     .Add(colAfterHidden)
                 End With
 
-            Case CCommon.GE_TAB_INDEX.TAG_INFO
+            Case CCommon.GE_TAB_INDEX.TAG
 
                 colChangeFilePath2 = Nothing
                 colBeforeTitle = Nothing

@@ -103,7 +103,7 @@ Public Class frmUndo
         lstUndoData.Columns.AddRange(New ColumnHeader() {cHead1A, cHead2B, cHead3C, cHead4D})
         ' One comparer mode per column, in the same order as the four headers added above.
         lstUndoData.columnComparermodes = New SortListView.SE_COMPARERMODE() _
-                            {SortListView.SE_COMPARERMODE.STRING, SortListView.SE_COMPARERMODE.STRING, SortListView.SE_COMPARERMODE.STRING, SortListView.SE_COMPARERMODE.STRING}
+                            {SortListView.SE_COMPARERMODE.TYPE_STRING, SortListView.SE_COMPARERMODE.TYPE_STRING, SortListView.SE_COMPARERMODE.TYPE_STRING, SortListView.SE_COMPARERMODE.TYPE_STRING}
         lstUndoData.View = View.Details
         lstUndoData.ResumeLayout(False)
 

@@ -1,0 +1,32 @@
+''' <summary>
+''' 数値専用テキストボックスセル
+''' ----------------------------------------
+''' 編集中は NumericTextBoxEditingControl を使う。列が TextBoxColumnBase の場合は
+''' その imeMode・maxLength を編集コントロールへ渡す。
+''' </summary>
+Public Class NumericTextBoxCell
+    Inherits DataGridViewTextBoxCell
+
+    Public Overrides ReadOnly Property EditType() As Type
+        Get
+            Return GetType(NumericTextBoxEditingControl)
+        End Get
+    End Property
+
+    Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, _
+                                                  ByVal initialFormattedValue As Object, _
+                                                  ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+
+        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+
+        Dim lctlEditing As NumericTextBoxEditingControl = DirectCast(Me.DataGridView.EditingControl, NumericTextBoxEditingControl)
+        Dim lcolColumn As TextBoxColumnBase = TryCast(Me.OwningColumn, TextBoxColumnBase)
+        If lcolColumn IsNot Nothing Then
+            lctlEditing.ImeMode = lcolColumn.imeMode
+            lctlEditing.MaxLength = lcolColumn.maxLength
+        End If
+        lctlEditing.Text = Convert.ToString(initialFormattedValue)
+
+    End Sub
+
+End Class
