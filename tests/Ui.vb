@@ -1,0 +1,77 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs Windows Forms code on its own STA thread and answers the dialogs it opens.
+''' </summary>
+Friend Class Ui
+
+    ''' <summary>Texts of the message boxes shown, in order.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Answer given to each message box (OK, Yes, No ...).</summary>
+    Public Answer As DialogResult = DialogResult.OK
+    ''' <summary>Called with each other modal dialog; it must close the dialog.</summary>
+    Public OnDialog As Action(Of Form) = Sub(f) f.Close()
+
+    Private _timer As System.Windows.Forms.Timer
+
+    Public Shared Function Run(ByVal action As Action(Of Ui), Optional ByVal answer As DialogResult = DialogResult.OK) As Ui
+        Dim ui As New Ui With {.Answer = answer}
+        Dim err As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    ui._timer = New System.Windows.Forms.Timer With {.Interval = 100}
+                                    AddHandler ui._timer.Tick, AddressOf ui.Tick
+                                    ui._timer.Start()
+                                    action(ui)
+                                Catch ex As Exception
+                                    err = ex
+                                Finally
+                                    ui._timer.Stop()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        f.Dispose()
+                                    Next
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If err IsNot Nothing Then Throw New Exception(err.ToString())
+        Return ui
+    End Function
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = Answer
+            ElseIf f.Modal Then
+                OnDialog(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Lets queued messages run.</summary>
+    Public Shared Sub Pump(Optional ByVal milliseconds As Integer = 200)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While DateTime.Now < until
+    End Sub
+
+    ''' <summary>Calls a private member of an object.</summary>
+    Public Shared Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
+        Return m.Invoke(target, args)
+    End Function
+
+    ''' <summary>Makes a folder of its own under the temp folder.</summary>
+    Public Shared Function NewFolder() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "rename-tests", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
+End Class
