@@ -67,6 +67,33 @@ Friend Class Ui
         Return m.Invoke(target, args)
     End Function
 
+    ''' <summary>Opens the main window as Program does, on default settings.</summary>
+    Public Shared Function NewMain() As Rename.frmMain
+        Rename.My.MySettings.Default.Reset()
+        Dim frm As New Rename.frmMain(False)
+        frm.Show()
+        Pump()
+        Return frm
+    End Function
+
+    ''' <summary>Fills the main window's list from a folder through its import command.</summary>
+    Public Shared Sub Import(ByVal frm As Rename.frmMain, ByVal folder As String, Optional ByVal subFolders As Boolean = False)
+        frm.txtFolderPass.Text = folder
+        frm.chkSubIn.Checked = subFolders
+        frm.btnImport.PerformClick()
+        Pump()
+    End Sub
+
+    ''' <summary>Makes files (name, content) in a new folder.</summary>
+    Public Shared Function NewFolder(ParamArray names As String()) As String
+        Dim dir As String = NewFolder()
+        For Each name As String In names
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(dir, name)))
+            File.WriteAllText(Path.Combine(dir, name), name)
+        Next
+        Return dir
+    End Function
+
     ''' <summary>Makes a folder of its own under the temp folder.</summary>
     Public Shared Function NewFolder() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "rename-tests", Guid.NewGuid().ToString("N"))
