@@ -146,7 +146,7 @@ Public Class ListView_EX2
             MyBase.Items.Clear()
             isAllClear = True
         Else
-            For Each lvitm As ListViewItem In MyBase.SelectedItems
+            For Each lvitm As ListViewItem In MyBase.SelectedItems.Cast(Of ListViewItem).ToArray()
                 MyBase.Items.Remove(lvitm)
                 Application.DoEvents()
             Next

@@ -718,7 +718,7 @@ Partial Public Class frmMain
         ' gives {".JPG", ".PNG"}. An empty box gives a single empty entry.
         searchExtension = Split(trimEx, ",")
 
-        For Each lvItm As ListViewItem In lstFileData.Items
+        For Each lvItm As ListViewItem In lstFileData.Items.Cast(Of ListViewItem).ToArray()
             ' 大文字、小文字を区別しています。
             searchListView_Sub(searchString, searchExtension, isSibori, lvItm)
             Me.tssProgressBar.PerformStep()

@@ -39,7 +39,7 @@ Partial Public Class frmMain
         lstFileData.BeginUpdate()
 
         Dim path As String
-        For Each item As ListViewItem In lstFileData.SelectedItems
+        For Each item As ListViewItem In lstFileData.SelectedItems.Cast(Of ListViewItem).ToArray()
             ' Folder, name and extension come from subitems 3, 0 and 1, and no dot is added. For
             ' C:\a\b.txt the row must hold "C:\a", "b" and ".txt".
             path = IO.Path.Combine(item.SubItems(3).Text, item.SubItems(0).Text & item.SubItems(1).Text)
