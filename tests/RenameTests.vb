@@ -132,4 +132,46 @@ Public Class RenameTests
         Assert.StartsWith("以下のいずれかの理由", result.Messages(4))
     End Sub
 
+    <Fact>
+    Public Sub NumberingSettingsFromTheirDialogAreUsedAndKept()
+        Dim dir As String = Ui.NewFolder("a.txt", "b.txt")
+        Ui.Run(Sub(ui)
+                   ui.OnDialog = Sub(f)
+                                     Dim conf As frmConfig_Renban = DirectCast(f, frmConfig_Renban)
+                                     conf.txtNumber.Text = "5"
+                                     conf.cmbKeta.Text = "3"
+                                     conf.cmbAddPos.SelectedIndex = 0
+                                     conf.btnOK.PerformClick()
+                                 End Sub
+                   Dim frm As frmMain = Ui.NewMain()
+                   Ui.Import(frm, dir)
+                   frm.btnConfig1.PerformClick()
+                   Assert.Equal("005さんぷる", frm.txtSeqSample2.Text)
+                   frm.rbtChangeAllFile.Checked = True
+                   frm.txtChangeName.Text = "x"
+                   frm.btnExecConf.PerformClick()
+                   Assert.Equal({"005x", "006x"}, frm.lstFileData.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).OrderBy(Function(n) n))
+                   frm.Close()
+                   Rename.My.MySettings.Default.Reload()
+                   Assert.Equal("5", Rename.My.MySettings.Default.number)
+                   Assert.Equal("3", Rename.My.MySettings.Default.ketaString)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditingANameInTheListRenamesTheFile()
+        Dim dir As String = Ui.NewFolder("old.txt", "taken.txt")
+        Ui.Run(Sub(ui)
+                   Dim frm As frmMain = Ui.NewMain()
+                   Ui.Import(frm, dir)
+                   Dim item As ListViewItem = frm.lstFileData.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "old")
+                   frm.lstFileData.FocusedItem = item
+                   Dim taken As New LabelEditEventArgs(item.Index, "taken")
+                   Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", taken)
+                   Assert.True(taken.CancelEdit)
+                   Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "new"))
+               End Sub)
+        Assert.Equal({"new.txt", "taken.txt"}, OnDisk(dir))
+    End Sub
+
 End Class
