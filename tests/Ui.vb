@@ -14,6 +14,8 @@ Friend Class Ui
     Public OnDialog As Action(Of Form) = Sub(f) f.Close()
 
     Private _timer As System.Windows.Forms.Timer
+    Private ReadOnly _inDialog As New HashSet(Of Form)
+    Private _dialogError As Exception
 
     Public Shared Function Run(ByVal action As Action(Of Ui), Optional ByVal answer As DialogResult = DialogResult.OK) As Ui
         Dim ui As New Ui With {.Answer = answer}
@@ -24,6 +26,7 @@ Friend Class Ui
                                     AddHandler ui._timer.Tick, AddressOf ui.Tick
                                     ui._timer.Start()
                                     action(ui)
+                                    If ui._dialogError IsNot Nothing Then Throw ui._dialogError
                                 Catch ex As Exception
                                     err = ex
                                 Finally
@@ -35,7 +38,7 @@ Friend Class Ui
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        t.Join()
+        If Not t.Join(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("UI hung; messages: " & String.Join(" | ", ui.Messages))
         If err IsNot Nothing Then Throw New Exception(err.ToString())
         Return ui
     End Function
@@ -46,8 +49,19 @@ Friend Class Ui
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
-            ElseIf f.Modal Then
-                OnDialog(f)
+            ElseIf f.Modal AndAlso Not _inDialog.Contains(f) Then
+                ' Message boxes that the dialog opens are still answered by later ticks.
+                _inDialog.Add(f)
+                ' Run after this tick returns, so that the timer can answer the dialog's own message boxes.
+                Dim dialog As Form = f
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        OnDialog(dialog)
+                                                    Catch ex As Exception
+                                                        _dialogError = ex
+                                                        dialog.Close()
+                                                    End Try
+                                                End Sub))
             End If
         Next
     End Sub
@@ -71,6 +85,13 @@ Friend Class Ui
     Public Shared Function NewMain() As Rename.frmMain
         Rename.My.MySettings.Default.Reset()
         Dim frm As New Rename.frmMain(False)
+        ' Starts without the undo history that an earlier test left.
+        Dim undoFile As String = CStr(GetType(Rename.frmMain).GetField("_undoFilePath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm))
+        If File.Exists(undoFile) Then
+            frm.Dispose()
+            File.Delete(undoFile)
+            frm = New Rename.frmMain(False)
+        End If
         frm.Show()
         Pump()
         Return frm
