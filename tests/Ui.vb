@@ -15,6 +15,7 @@ Friend Class Ui
 
     Private _timer As System.Windows.Forms.Timer
     Private ReadOnly _inDialog As New HashSet(Of Form)
+    Private ReadOnly _seen As New HashSet(Of Form)
     Private _dialogError As Exception
 
     Public Shared Function Run(ByVal action As Action(Of Ui), Optional ByVal answer As DialogResult = DialogResult.OK) As Ui
@@ -49,7 +50,8 @@ Friend Class Ui
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
-            ElseIf f.Modal AndAlso Not _inDialog.Contains(f) Then
+            ElseIf f.Modal AndAlso Not _seen.Add(f) AndAlso Not _inDialog.Contains(f) Then
+                ' Acted on from its second tick, once it has loaded.
                 ' Message boxes that the dialog opens are still answered by later ticks.
                 _inDialog.Add(f)
                 ' Run after this tick returns, so that the timer can answer the dialog's own message boxes.
