@@ -236,6 +236,8 @@ Partial Public Class frmMain
         ' Application.Exit returns once the forms have closed, so this still runs. It deletes the
         ' folder two levels above the user config file, which also holds the undo file.
         Directory.Delete(applicationLocalData, True)
+        ' Under Mono the settings are not kept in that folder, so they are reset where they are.
+        My.Settings.Reset()
 
     End Sub
 
