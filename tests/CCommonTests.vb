@@ -44,6 +44,7 @@ Public Class CCommonTests
     <Fact>
     Public Sub NullCharEndsTheText()
         Assert.Equal("Title", CCommon.trimNullChar("Title" & ControlChars.NullChar & "junk"))
+        Assert.Equal("Title", CCommon.trimNullChar(ChrW(&HFEFF) & "Title"))
     End Sub
 
     <Fact>

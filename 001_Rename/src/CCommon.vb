@@ -157,9 +157,10 @@ Public NotInheritable Class CCommon
     End Function
 
     ''' <summary>
-    ''' 最初の Null 文字以降を取り除く
+    ''' 最初の Null 文字以降と、先頭のバイトオーダーマーク（UTF-16 のタグを読むと残る）を取り除く
     ''' </summary>
     Public Shared Function trimNullChar(ByVal value As String) As String
+        value = value.TrimStart(ChrW(&HFEFF))
         Dim index As Integer = value.IndexOf(ControlChars.NullChar)
         If index >= 0 Then
             Return value.Substring(0, index)
