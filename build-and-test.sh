@@ -9,7 +9,9 @@ XDG_CONFIG_HOME=$(mktemp -d); XDG_DATA_HOME=$(mktemp -d)
 export MONO_IOMAP=all
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 set +e
-xvfb-run -a mono "$runner" "$PWD/tests/bin/Debug/net48/Tests.dll" -parallel none | tee /tmp/rename-tests.log
+# A window manager gives the windows focus and activation, as on a desktop.
+xvfb-run -a bash -c 'openbox & sleep 1; exec mono "$0" "$1" -parallel none' \
+  "$runner" "$PWD/tests/bin/Debug/net48/Tests.dll" | tee /tmp/rename-tests.log
 rc=${PIPESTATUS[0]}
 set -e
 line=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' /tmp/rename-tests.log | tail -1)

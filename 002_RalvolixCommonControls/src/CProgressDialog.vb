@@ -67,8 +67,13 @@ Public Class CProgressDialog
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
 
-            ' Only drops references. The form itself is disposed by run() after ShowDialog
-            ' returns.
+            ' Closes the dialog on its own thread (form_Closing accepts it once _isClosing is
+            ' set), then drops references. The form itself is disposed by run() after
+            ' ShowDialog returns.
+            If Not Me._form Is Nothing AndAlso Not Me._form.IsDisposed Then
+                Me._isClosing = True
+                Me._form.Invoke(New MethodInvoker(AddressOf Me._form.Close))
+            End If
             Me._startEvent = Nothing
             Me._thread = Nothing
             Me._icon = Nothing

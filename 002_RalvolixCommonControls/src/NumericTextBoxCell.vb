@@ -13,13 +13,18 @@ Public Class NumericTextBoxCell
         End Get
     End Property
 
+    ''' <summary>
+    ''' The text-box base is not called: under Mono it puts its own text box in place of the
+    ''' grid's editing control. The editing control is set up here instead.
+    ''' </summary>
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, _
                                                   ByVal initialFormattedValue As Object, _
                                                   ByVal dataGridViewCellStyle As DataGridViewCellStyle)
 
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
-
         Dim lctlEditing As NumericTextBoxEditingControl = DirectCast(Me.DataGridView.EditingControl, NumericTextBoxEditingControl)
+        lctlEditing.EditingControlDataGridView = Me.DataGridView
+        lctlEditing.EditingControlRowIndex = rowIndex
+        lctlEditing.MaxLength = Me.MaxInputLength
         Dim lcolColumn As TextBoxColumnBase = TryCast(Me.OwningColumn, TextBoxColumnBase)
         If lcolColumn IsNot Nothing Then
             lctlEditing.ImeMode = lcolColumn.imeMode
