@@ -3,6 +3,8 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build tests/Tests.vbproj -nologo -v q
+dotnet build examples/CommonExample/CommonExample.vbproj -nologo -v q
+dotnet build examples/ControlsExample/ControlsExample.vbproj -nologo -v q
 # Settings and the undo history of the tests go to a folder of their own.
 export XDG_CONFIG_HOME XDG_DATA_HOME
 XDG_CONFIG_HOME=$(mktemp -d); XDG_DATA_HOME=$(mktemp -d)
