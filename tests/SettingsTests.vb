@@ -72,6 +72,7 @@ Public Class SettingsTests
                    Ui.Pump()
                    Assert.False(frm.IsDisposed)
                    Assert.True(frm.NotifyIcon.Visible)
+                   Assert.False(frm.Visible)
                End Sub)
     End Sub
 
