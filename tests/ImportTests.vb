@@ -2,17 +2,13 @@ Imports Rename
 
 Public Class ImportTests
 
-    Private Shared Function Names(ByVal frm As frmMain) As List(Of String)
-        Return frm.lstFileData.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & i.SubItems(1).Text).OrderBy(Function(n) n).ToList()
-    End Function
-
     <Fact>
     Public Sub ImportFillsTheListWithEachRowAndTheStatusBar()
         Dim dir As String = Ui.NewFolder("a.txt", "b.jpg", "sub/c.txt", "sub/deeper/d.txt")
         Ui.Run(Sub(ui)
                    Dim frm As frmMain = Ui.NewMain()
                    Ui.Import(frm, dir)
-                   Assert.Equal({"a.txt", "b.jpg"}, Names(frm))
+                   Assert.Equal({"a.txt", "b.jpg"}, Ui.Names(frm))
                    Dim row As ListViewItem = frm.lstFileData.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "a")
                    Assert.Equal(dir, row.SubItems(3).Text)
                    Assert.Equal(File.GetLastWriteTime(Path.Combine(dir, "a.txt")).ToString(), row.SubItems(5).Text)
@@ -30,13 +26,13 @@ Public Class ImportTests
                    Dim frm As frmMain = Ui.NewMain()
                    frm.cmbDeep.Text = "1"
                    Ui.Import(frm, dir, True)
-                   Assert.Equal({"a.txt", "c.txt"}, Names(frm))
+                   Assert.Equal({"a.txt", "c.txt"}, Ui.Names(frm))
                    frm.cmbDeep.SelectedIndex = 0
                    Ui.Import(frm, dir, True)
-                   Assert.Equal({"a.txt", "c.txt", "d.txt"}, Names(frm))
+                   Assert.Equal({"a.txt", "c.txt", "d.txt"}, Ui.Names(frm))
                    frm.chkAddList.Checked = True
                    Ui.Import(frm, other)
-                   Assert.Equal({"a.txt", "c.txt", "d.txt", "x.txt"}, Names(frm))
+                   Assert.Equal({"a.txt", "c.txt", "d.txt", "x.txt"}, Ui.Names(frm))
                End Sub)
     End Sub
 
@@ -47,7 +43,7 @@ Public Class ImportTests
                                       Dim frm As frmMain = Ui.NewMain()
                                       Ui.Import(frm, dir)
                                       Ui.Import(frm, Path.Combine(dir, "missing"))
-                                      Assert.Equal({"a.txt"}, Names(frm))
+                                      Assert.Equal({"a.txt"}, Ui.Names(frm))
                                   End Sub)
         Assert.Equal({"フォルダが存在しません。"}, result.Messages)
     End Sub
@@ -61,7 +57,7 @@ Public Class ImportTests
                    Dim data As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(dir, "a.txt"), dir})
                    Dim args As New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
                    Ui.CallPrivate(frm.lstFileData, "OnDragDrop", args)
-                   Assert.Equal({"a.txt"}, Names(frm))
+                   Assert.Equal({"a.txt"}, Ui.Names(frm))
                    Ui.CallPrivate(frm.txtFolderPass, "OnDragEnter", args)
                    Assert.Equal(DragDropEffects.None, args.Effect)
                    Dim folderArgs As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {dir}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
@@ -77,7 +73,7 @@ Public Class ImportTests
         ' The test runner's own command line names Tests.dll, an existing file.
         Ui.Run(Sub(ui)
                    Dim frm As frmMain = Ui.NewMain()
-                   Assert.Contains("Tests.dll", Names(frm))
+                   Assert.Contains("Tests.dll", Ui.Names(frm))
                End Sub)
     End Sub
 

@@ -2,10 +2,6 @@ Imports Rename
 
 Public Class ListCommandTests
 
-    Private Shared Function Names(ByVal frm As frmMain) As List(Of String)
-        Return frm.lstFileData.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & i.SubItems(1).Text).OrderBy(Function(n) n).ToList()
-    End Function
-
     Private Shared Sub SelectOnly(ByVal frm As frmMain, ByVal name As String)
         For Each item As ListViewItem In frm.lstFileData.Items
             item.Selected = (item.Text & item.SubItems(1).Text = name)
@@ -25,10 +21,10 @@ Public Class ListCommandTests
                    frm.tsmSelectChangeMain.PerformClick()
                    Assert.Equal({"b", "c"}, frm.lstFileData.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n))
                    frm.tsmClearMain.PerformClick()
-                   Assert.Equal({"a.txt"}, Names(frm))
+                   Assert.Equal({"a.txt"}, Ui.Names(frm))
                    Assert.True(frm.tsmUndoMain.Enabled)
                    frm.tsmAllClearMain.PerformClick()
-                   Assert.Empty(Names(frm))
+                   Assert.Empty(Ui.Names(frm))
                    Assert.Contains("0", frm.tssLblAllFile.Text)
                End Sub, DialogResult.Yes)
         Assert.Equal(3, Directory.GetFiles(dir).Length)
@@ -45,7 +41,7 @@ Public Class ListCommandTests
                                       frm.tsmRecycleMain.PerformClick()
                                       SelectOnly(frm, "b.txt")
                                       frm.tsmFullDeleteMain.PerformClick()
-                                      Assert.Equal({"c.txt"}, Names(frm))
+                                      Assert.Equal({"c.txt"}, Ui.Names(frm))
                                   End Sub, DialogResult.Yes)
         Assert.Equal({Path.Combine(dir, "c.txt")}, Directory.GetFiles(dir))
         Dim trashed As String = Directory.GetFiles(Path.Combine(trash, "files")).First(Function(f) File.ReadAllText(f) = "a.txt")
@@ -65,7 +61,7 @@ Public Class ListCommandTests
                    SelectOnly(frm, "make.sh")
                    frm.tsmProcStartCtxt.PerformClick()
                    Ui.Pump(2500)
-                   Assert.Equal({"made.txt", "make.sh"}, Names(frm))
+                   Assert.Equal({"made.txt", "make.sh"}, Ui.Names(frm))
                End Sub)
     End Sub
 

@@ -6,10 +6,6 @@ Public Class RenameTests
         Return frm.lstFileData.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(2).Text & i.SubItems(1).Text).OrderBy(Function(n) n).ToList()
     End Function
 
-    Private Shared Function OnDisk(ByVal dir As String) As List(Of String)
-        Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n).ToList()
-    End Function
-
     ''' <summary>Imports the folder, sets the tab up, previews, then executes on all files.</summary>
     Private Shared Function Run(ByVal dir As String, ByVal tab As CCommon.GE_TAB_INDEX, ByVal setUp As Action(Of frmMain), ByRef previewed As List(Of String)) As Ui
         Dim p As List(Of String) = Nothing
@@ -33,7 +29,7 @@ Public Class RenameTests
         Dim previewed As List(Of String) = Nothing
         Run(dir, CCommon.GE_TAB_INDEX.CHANGE_NAME, Sub(frm) frm.txtChangeName.Text = "photo", previewed)
         Assert.Equal({"photo1", "photo2", "photo3"}, previewed.Select(Function(n) Path.GetFileNameWithoutExtension(n)))
-        Assert.Equal(previewed, OnDisk(dir))
+        Assert.Equal(previewed, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
@@ -46,7 +42,7 @@ Public Class RenameTests
                                                    frm.chkUpAndLow.Checked = False
                                                End Sub, previewed)
         Assert.Equal({".txt", "v2-one.txt", "v2-two.txt"}, previewed)
-        Assert.Equal({"final.txt", "v2-one.txt", "v2-two.txt"}, OnDisk(dir))
+        Assert.Equal({"final.txt", "v2-one.txt", "v2-two.txt"}, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
@@ -58,7 +54,7 @@ Public Class RenameTests
                                                   frm.txtInsert.Text = "new_"
                                                   frm.cmbInsertPos.SelectedIndex = 0
                                               End Sub, previewed)
-        Assert.Equal({"new_abc.txt", "new_xyz.txt"}, OnDisk(dir))
+        Assert.Equal({"new_abc.txt", "new_xyz.txt"}, Ui.OnDisk(dir))
         Run(dir, CCommon.GE_TAB_INDEX.INSERT, Sub(frm)
                                                   frm.rbtInsertPreset.Checked = True
                                                   frm.cmbInsertPreset.SelectedIndex = 3
@@ -68,7 +64,7 @@ Public Class RenameTests
                                                   frm.txtInsertPos.Text = "1"
                                               End Sub, previewed)
         Dim folder As String = Path.GetFileName(dir)
-        Assert.Equal({"new_ab[" & folder & "]c.txt", "new_xy[" & folder & "]z.txt"}, OnDisk(dir))
+        Assert.Equal({"new_ab[" & folder & "]c.txt", "new_xy[" & folder & "]z.txt"}, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
@@ -79,19 +75,19 @@ Public Class RenameTests
                                                   frm.rbtDelStr.Checked = True
                                                   frm.cmbDelStr.SelectedIndex = 0
                                               End Sub, previewed)
-        Assert.Equal({"memo（2）.txt", "report.txt"}, OnDisk(dir))
+        Assert.Equal({"memo（2）.txt", "report.txt"}, Ui.OnDisk(dir))
         Run(dir, CCommon.GE_TAB_INDEX.DELETE, Sub(frm)
                                                   frm.rbtDelStr.Checked = True
                                                   frm.cmbDelStr.SelectedIndex = 3
                                               End Sub, previewed)
-        Assert.Equal({"memo.txt", "report.txt"}, OnDisk(dir))
+        Assert.Equal({"memo.txt", "report.txt"}, Ui.OnDisk(dir))
         Run(dir, CCommon.GE_TAB_INDEX.DELETE, Sub(frm)
                                                   frm.rbtDelPos.Checked = True
                                                   frm.cmbDelPos.SelectedIndex = 0
                                                   frm.txtDelPos.Text = "1"
                                                   frm.txtDelNum.Text = "2"
                                               End Sub, previewed)
-        Assert.Equal({"mo.txt", "port.txt"}, OnDisk(dir))
+        Assert.Equal({"mo.txt", "port.txt"}, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
@@ -99,9 +95,9 @@ Public Class RenameTests
         Dim dir As String = Ui.NewFolder("a.txt", "b7.txt")
         Dim previewed As List(Of String) = Nothing
         Run(dir, CCommon.GE_TAB_INDEX.SEQUENCE, Sub(frm) frm.chkSeqFresh.Checked = True, previewed)
-        Assert.Equal({"a", "b"}, OnDisk(dir).Select(Function(n) n.Substring(0, 1)).OrderBy(Function(n) n))
-        Assert.Equal({"1", "2"}, OnDisk(dir).Select(Function(n) n.Substring(1, 1)).OrderBy(Function(n) n))
-        Assert.Equal(previewed, OnDisk(dir))
+        Assert.Equal({"a", "b"}, Ui.OnDisk(dir).Select(Function(n) n.Substring(0, 1)).OrderBy(Function(n) n))
+        Assert.Equal({"1", "2"}, Ui.OnDisk(dir).Select(Function(n) n.Substring(1, 1)).OrderBy(Function(n) n))
+        Assert.Equal(previewed, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
@@ -123,7 +119,7 @@ Public Class RenameTests
                                       frm.txtRepAfter.Text = "b"
                                       frm.btnExecRename.PerformClick()
                                   End Sub, DialogResult.Yes)
-        Assert.Equal({"a.txt", "b.txt"}, OnDisk(dir))
+        Assert.Equal({"a.txt", "b.txt"}, Ui.OnDisk(dir))
         Assert.Equal(5, result.Messages.Count)
         Assert.Equal("変更するファイルを選択してください。", result.Messages(0))
         Assert.Equal("変更後のファイル名を入力してください。", result.Messages(1))
@@ -171,7 +167,7 @@ Public Class RenameTests
                    Assert.True(taken.CancelEdit)
                    Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "new"))
                End Sub)
-        Assert.Equal({"new.txt", "taken.txt"}, OnDisk(dir))
+        Assert.Equal({"new.txt", "taken.txt"}, Ui.OnDisk(dir))
     End Sub
 
 End Class

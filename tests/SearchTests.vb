@@ -2,10 +2,6 @@ Imports Rename
 
 Public Class SearchTests
 
-    Private Shared Function Names(ByVal frm As frmMain) As List(Of String)
-        Return frm.lstFileData.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & i.SubItems(1).Text).OrderBy(Function(n) n).ToList()
-    End Function
-
     <Fact>
     Public Sub NarrowingKeepsMatchingNamesAndExtensionsAndUndoBringsTheListBack()
         Dim dir As String = Ui.NewFolder("photo1.jpg", "photo2.png", "memo.txt", "xphotox.jpg")
@@ -14,15 +10,15 @@ Public Class SearchTests
                                       Ui.Import(frm, dir)
                                       frm.txtSearchString.Text = "photo*"
                                       frm.btnSearch.PerformClick()
-                                      Assert.Equal({"photo1.jpg", "photo2.png"}, Names(frm))
+                                      Assert.Equal({"photo1.jpg", "photo2.png"}, Ui.Names(frm))
                                       frm.txtExtension.Text = ".jpg"
                                       frm.txtSearchString.Text = "photo"
                                       frm.chkAimai.Checked = True
                                       frm.btnSearch.PerformClick()
-                                      Assert.Equal({"photo1.jpg"}, Names(frm))
+                                      Assert.Equal({"photo1.jpg"}, Ui.Names(frm))
                                       Assert.Contains("1", frm.tssLblAllFile.Text)
                                       frm.tsmUndoMain.PerformClick()
-                                      Assert.Equal({"photo1.jpg", "photo2.png"}, Names(frm))
+                                      Assert.Equal({"photo1.jpg", "photo2.png"}, Ui.Names(frm))
                                   End Sub, DialogResult.Yes)
         Assert.Equal({"検索が完了しました。", "検索が完了しました。", "リストを元に戻してもよろしいですか？"}, result.Messages)
     End Sub
@@ -35,7 +31,7 @@ Public Class SearchTests
                                       Ui.Import(frm, dir)
                                       frm.txtSearchString.Text = "zzz"
                                       frm.btnSearch.PerformClick()
-                                      Assert.Equal({"a.txt", "b.txt"}, Names(frm))
+                                      Assert.Equal({"a.txt", "b.txt"}, Ui.Names(frm))
                                   End Sub)
         Assert.Equal({"検索に一致するファイルが見つかりませんでした。"}, result.Messages)
     End Sub
@@ -52,7 +48,7 @@ Public Class SearchTests
                                       frm.lstFileData.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "misc").Selected = True
                                       frm.chkAimai2.Checked = True
                                       frm.btnlstSearch.PerformClick()
-                                      Assert.Equal({"misc.txt", "report.txt", "report2.txt"}, Names(frm))
+                                      Assert.Equal({"misc.txt", "report.txt", "report2.txt"}, Ui.Names(frm))
                                   End Sub)
         Assert.Equal({"変更後のファイル名を入力してください。", "変更後のファイル名で検索する場合は変更するファイルを選択してください。", "検索が完了しました。"}, result.Messages)
     End Sub

@@ -2,10 +2,6 @@ Imports Rename
 
 Public Class TagTests
 
-    Private Shared Function OnDisk(ByVal dir As String) As List(Of String)
-        Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n).ToList()
-    End Function
-
     Private Shared Function Mp3Frames(ByVal title As String) As List(Of Byte())
         Return New List(Of Byte()) From {
             TagFiles.Frame23("TIT2", TagFiles.Latin(title)),
@@ -43,7 +39,7 @@ Public Class TagTests
                                frm.txtNameFromTag.SelectionStart = frm.txtNameFromTag.Text.Length
                            Next
                        End Sub)
-        Assert.Equal({"03_Artist_Song_Rock_x_.mp3"}, OnDisk(dir))
+        Assert.Equal({"03_Artist_Song_Rock_x_.mp3"}, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
@@ -57,7 +53,7 @@ Public Class TagTests
                            frm.txtNameFromTag.Text = CCommon.GC_TAG_NAME_MAKE & "-" & CCommon.GC_TAG_NAME_MODEL & "-" & CCommon.GC_TAG_NAME_IMAGEDESCRIPTION & "-" &
                                CCommon.GC_TAG_NAME_CREATORTOOL & "-" & CCommon.GC_TAG_NAME_ARTIST & "-" & CCommon.GC_TAG_NAME_DATETIMEORIGINAL
                        End Sub)
-        Assert.Equal({"Canon-EOS-1D-Sunset-Firmware-Taro-20200506.jpg"}, OnDisk(dir))
+        Assert.Equal({"Canon-EOS-1D-Sunset-Firmware-Taro-20200506.jpg"}, Ui.OnDisk(dir))
     End Sub
 
     <Fact>

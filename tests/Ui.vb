@@ -117,6 +117,16 @@ Friend Class Ui
         Return dir
     End Function
 
+    ''' <summary>The list's rows as name and extension, sorted.</summary>
+    Public Shared Function Names(ByVal frm As Rename.frmMain) As List(Of String)
+        Return frm.lstFileData.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & i.SubItems(1).Text).OrderBy(Function(n) n).ToList()
+    End Function
+
+    ''' <summary>The names of the files in a folder, sorted.</summary>
+    Public Shared Function OnDisk(ByVal dir As String) As List(Of String)
+        Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n).ToList()
+    End Function
+
     ''' <summary>Makes a folder of its own under the temp folder.</summary>
     Public Shared Function NewFolder() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "rename-tests", Guid.NewGuid().ToString("N"))

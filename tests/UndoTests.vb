@@ -2,10 +2,6 @@ Imports Rename
 
 Public Class UndoTests
 
-    Private Shared Function OnDisk(ByVal dir As String) As List(Of String)
-        Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n).ToList()
-    End Function
-
     Private Shared Sub Rename(ByVal frm As frmMain, ByVal tab As CCommon.GE_TAB_INDEX, ByVal setUp As Action)
         frm.tabControl.SelectedIndex = tab
         frm.rbtChangeAllFile.Checked = True
@@ -26,7 +22,7 @@ Public Class UndoTests
                                                                  frm.txtRepAfter.Text = "c"
                                                              End Sub)
                    frm.Close()
-                   Assert.Equal({"c.txt"}, OnDisk(dir))
+                   Assert.Equal({"c.txt"}, Ui.OnDisk(dir))
 
                    ui.OnDialog = Sub(f)
                                      Dim undo As frmUndo = DirectCast(f, frmUndo)
@@ -47,7 +43,7 @@ Public Class UndoTests
                    Assert.False(restarted.btnExecUndo.Enabled)
                End Sub, DialogResult.Yes)
         Assert.Equal({1, 1}, listed)
-        Assert.Equal({"a.txt"}, OnDisk(dir))
+        Assert.Equal({"a.txt"}, Ui.OnDisk(dir))
     End Sub
 
     <Fact>
