@@ -77,4 +77,27 @@ Public Class ImportTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CancelOnTheWaitDialogStopsALongImport()
+        Dim dir As String = Ui.NewFolder(Enumerable.Range(1, 40).Select(Function(i) "sub" & i.ToString() & "/f.txt").ToArray())
+        Ui.Run(Sub(ui)
+                   Dim frm As frmMain = Ui.NewMain()
+                   Dim clicked As Boolean = False
+                   Dim closer As New Timer With {.Interval = 20}
+                   AddHandler closer.Tick, Sub()
+                                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                   If TypeOf f Is frmWait AndAlso f.Visible Then
+                                                       DirectCast(f, frmWait).btnCancelWait.PerformClick()
+                                                       clicked = True
+                                                   End If
+                                               Next
+                                           End Sub
+                   closer.Start()
+                   Ui.Import(frm, dir, True)
+                   closer.Stop()
+                   Assert.True(clicked)
+                   Assert.InRange(frm.lstFileData.Items.Count, 0, 39)
+               End Sub)
+    End Sub
+
 End Class
