@@ -102,4 +102,16 @@ Public Class SettingsTests
         Assert.Equal("", Settings.folderPassName)
     End Sub
 
+    <Fact>
+    Public Sub HelpWithoutItsFileDoesNothing()
+        Dim result As Ui = Ui.Run(Sub(ui)
+                                      Dim frm As frmMain = Ui.NewMain()
+                                      Assert.False(File.Exists(Path.Combine(Application.StartupPath, "Rename.chm")))
+                                      frm.tsmHelpMain.PerformClick()
+                                      Ui.Pump()
+                                      Assert.Equal(1, Application.OpenForms.Count)
+                                  End Sub)
+        Assert.Empty(result.Messages)
+    End Sub
+
 End Class
