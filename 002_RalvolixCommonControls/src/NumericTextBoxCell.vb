@@ -24,11 +24,12 @@ Public Class NumericTextBoxCell
         Dim lctlEditing As NumericTextBoxEditingControl = DirectCast(Me.DataGridView.EditingControl, NumericTextBoxEditingControl)
         lctlEditing.EditingControlDataGridView = Me.DataGridView
         lctlEditing.EditingControlRowIndex = rowIndex
-        lctlEditing.MaxLength = Me.MaxInputLength
         Dim lcolColumn As TextBoxColumnBase = TryCast(Me.OwningColumn, TextBoxColumnBase)
         If lcolColumn IsNot Nothing Then
             lctlEditing.ImeMode = lcolColumn.imeMode
             lctlEditing.MaxLength = lcolColumn.maxLength
+        Else
+            lctlEditing.MaxLength = Me.MaxInputLength
         End If
         lctlEditing.Text = Convert.ToString(initialFormattedValue)
 
