@@ -30,6 +30,44 @@ Public Class ListCommandTests
         Assert.Equal(3, Directory.GetFiles(dir).Length)
     End Sub
 
+    ''' <summary>Whether the screen shows text in a column of a row of the list.</summary>
+    Friend Shared Function Shows(ByVal frm As frmMain, ByVal item As ListViewItem, ByVal column As Integer) As Boolean
+        Dim x As Integer = frm.lstFileData.Columns.Cast(Of ColumnHeader).Take(column).Sum(Function(c) c.Width)
+        Return Ui.Drawn(frm.lstFileData, New Rectangle(x, item.Bounds.Y, frm.lstFileData.Columns(column).Width, item.Bounds.Height))
+    End Function
+
+    <Fact>
+    Public Sub RowsPutBackByListUndoAndAFailedSearchShowEveryColumn()
+        Dim dir As String = Ui.NewFolder("a.txt", "b.txt")
+        Ui.Run(Sub(ui)
+                   Dim frm As frmMain = Ui.NewMain()
+                   Ui.Import(frm, dir)
+                   SelectOnly(frm, "a.txt")
+                   frm.tsmClearMain.PerformClick()
+                   frm.tsmUndoMain.PerformClick()
+                   frm.txtSearchString.Text = "zzz"
+                   frm.btnSearch.PerformClick()
+                   Assert.Equal({"a.txt", "b.txt"}, Ui.Names(frm))
+                   Assert.All(frm.lstFileData.Items.Cast(Of ListViewItem), Sub(i) Assert.True(Shows(frm, i, 1) AndAlso Shows(frm, i, 3)))
+               End Sub, DialogResult.Yes)
+    End Sub
+
+    <Fact>
+    Public Sub EscapeOnTheQuestionsKeepsTheListAndTheFiles()
+        Dim dir As String = Ui.NewFolder("a.txt", "b.txt")
+        Dim result As Ui = Ui.Run(Sub(ui)
+                                      Dim frm As frmMain = Ui.NewMain()
+                                      Ui.Import(frm, dir)
+                                      frm.tsmAllClearMain.PerformClick()
+                                      SelectOnly(frm, "a.txt")
+                                      frm.tsmRecycleMain.PerformClick()
+                                      frm.tsmFullDeleteMain.PerformClick()
+                                      Assert.Equal({"a.txt", "b.txt"}, Ui.Names(frm))
+                                  End Sub, DialogResult.Cancel)
+        Assert.Equal(3, result.Messages.Count)
+        Assert.Equal({"a.txt", "b.txt"}, Ui.OnDisk(dir))
+    End Sub
+
     <Fact>
     Public Sub RecycleMovesTheFileToTheTrashAndDeleteRemovesIt()
         Dim dir As String = Ui.NewFolder("a.txt", "b.txt", "c.txt")

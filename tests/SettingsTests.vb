@@ -56,6 +56,9 @@ Public Class SettingsTests
                    Assert.False(again.ToolStrip.Visible)
                    Assert.False(again.StatusStrip.Visible)
                    Assert.Equal(950, again.Width)
+                   again.tsmIsDispToolbar.PerformClick()
+                   ' Drawn, and the rest of the window moved down below it.
+                   Assert.True(Ui.Drawn(again.ToolStrip, again.ToolStrip.ClientRectangle) AndAlso again.ToolStripContainer1.ContentPanel.Top >= again.ToolStrip.Parent.Bottom)
                End Sub)
     End Sub
 

@@ -77,6 +77,18 @@ Friend Class Ui
         Loop While DateTime.Now < until
     End Sub
 
+    ''' <summary>Whether the screen shows something darker than a background (text, lines) in an area of a control.</summary>
+    Public Shared Function Drawn(ByVal control As Control, ByVal area As Rectangle) As Boolean
+        Pump()
+        area = control.RectangleToScreen(area)
+        Using shot As New Bitmap(area.Width, area.Height)
+            Using g As Graphics = Graphics.FromImage(shot)
+                g.CopyFromScreen(area.Location, Point.Empty, area.Size)
+            End Using
+            Return Enumerable.Range(0, area.Width).Any(Function(i) Enumerable.Range(0, area.Height).Any(Function(j) shot.GetPixel(i, j).GetBrightness() < 0.7))
+        End Using
+    End Function
+
     ''' <summary>Calls a private member of an object.</summary>
     Public Shared Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args As Object()) As Object
         Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)

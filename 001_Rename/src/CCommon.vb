@@ -157,6 +157,17 @@ Public NotInheritable Class CCommon
     End Function
 
     ''' <summary>
+    ''' 一覧の行のコピー（Mono の Clone はサブアイテムを元の行に結び付けたままにし、
+    ''' 別の一覧に入れると名前しか表示されないため、コピーのサブアイテムで行を作り直す）
+    ''' </summary>
+    Public Shared Function copyListViewItem(ByVal lvItem As ListViewItem) As ListViewItem
+        Dim copy As ListViewItem = DirectCast(lvItem.Clone, ListViewItem)
+        Dim subItems(copy.SubItems.Count - 1) As ListViewItem.ListViewSubItem
+        DirectCast(copy.SubItems, ICollection).CopyTo(subItems, 0)
+        Return New ListViewItem(subItems, copy.ImageIndex) With {.UseItemStyleForSubItems = copy.UseItemStyleForSubItems}
+    End Function
+
+    ''' <summary>
     ''' 最初の Null 文字以降と、先頭のバイトオーダーマーク（UTF-16 のタグを読むと残る）を取り除く
     ''' </summary>
     Public Shared Function trimNullChar(ByVal value As String) As String

@@ -18,9 +18,9 @@ Public Class CListViewItemList
     Public Sub New(ByVal lvitmCollection As ListView.ListViewItemCollection)
         _saveFileData = New List(Of ListViewItem)
         For Each lvitm As ListViewItem In lvitmCollection
-            ' Items are cloned because an item belongs to only one ListView; the copies also keep
+            ' Items are copied because an item belongs to only one ListView; the copies also keep
             ' their values when the list is edited later.
-            _saveFileData.Add(DirectCast(lvitm.Clone, ListViewItem))
+            _saveFileData.Add(CCommon.copyListViewItem(lvitm))
             ' This keeps the window responsive on long lists but lets other events run mid-copy.
             Application.DoEvents()
         Next

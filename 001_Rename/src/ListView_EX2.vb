@@ -255,11 +255,11 @@ Public Class ListView_EX2
                 insertIndex = dragTo + dragForIndex
             End If
 
-            ' The clone goes in before the original is removed, which is why an item above the
+            ' The copy goes in before the original is removed, which is why an item above the
             ' target needs the extra one.
             With MyBase.Items
                 'コピー
-                .Insert(insertIndex, DirectCast(dragItem.Clone, ListViewItem))
+                .Insert(insertIndex, CCommon.copyListViewItem(dragItem))
                 '挿入したアイテムをフォーカスする
                 .Item(insertIndex).Selected = True
                 .Item(insertIndex).Focused = True

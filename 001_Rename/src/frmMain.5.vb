@@ -194,6 +194,10 @@ Partial Public Class frmMain
                 Handles tsmIsDispToolbar.Click
 
         ToolStrip.Visible = tsmIsDispToolbar.Checked
+        ' Under Mono, a panel whose strip was hidden at start stays hidden and keeps its old size
+        ' until the panel itself is hidden and shown again.
+        ToolStrip.Parent.Visible = False
+        ToolStrip.Parent.Visible = True
 
     End Sub
 

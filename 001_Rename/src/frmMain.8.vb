@@ -19,6 +19,8 @@ Partial Public Class frmMain
         Else
             ' Button2 is the default, so pressing Enter answers No to a permanent delete.
             r = MessageBox.Show("選択したファイルを完全に削除してもよろしいですか？", "警告", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+            ' Mono lets Escape or the close box cancel a Yes/No box; that counts as No.
+            If r = DialogResult.Cancel Then r = DialogResult.No
         End If
 
         ' Only No aborts; any other result goes on to delete.

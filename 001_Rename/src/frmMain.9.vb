@@ -230,13 +230,13 @@ Partial Public Class frmMain
         ''リストアイテムをコピー
         For Each item As ListViewItem In lstFileData.Items
 
-            ' The third sub-item is blanked on the displayed item before cloning, so both the list
+            ' The third sub-item is blanked on the displayed item before copying, so both the list
             ' and the copy start without an old result; every item needs at least three sub-items
             ' or this throws.
             item.SubItems(2).Text = String.Empty
 
-            ' Clones go to the undo dialog, and the list is rebuilt from what it returns.
-            listItems.Add(item.Clone)
+            ' Copies go to the undo dialog, and the list is rebuilt from what it returns.
+            listItems.Add(CCommon.copyListViewItem(item))
             '更新処理を反映するためにUI解放
             Application.DoEvents()
 

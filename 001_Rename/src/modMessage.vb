@@ -65,6 +65,8 @@ Module modMessage
         ' Button2 is No, so pressing Enter does not confirm; only an explicit Yes returns
         ' DialogResult.Yes.
         result = MessageBox.Show(sMsg, MC_CAPTION_CONFIRM, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+        ' Mono lets Escape or the close box cancel a Yes/No box; that counts as No.
+        If result = DialogResult.Cancel Then result = DialogResult.No
         Return result
     End Function
 End Module
