@@ -91,6 +91,33 @@ Public Class RenameTests
     End Sub
 
     <Fact>
+    Public Sub DeletingFromTheEndMoreCharactersThanThePositionIsRefused()
+        Dim dir As String = Ui.NewFolder("mo.txt")
+        Dim previewed As List(Of String) = Nothing
+        Dim result As Ui = Run(dir, CCommon.GE_TAB_INDEX.DELETE, Sub(frm)
+                                                                     frm.rbtDelPos.Checked = True
+                                                                     frm.cmbDelPos.SelectedIndex = 1
+                                                                     frm.txtDelPos.Text = "1"
+                                                                     frm.txtDelNum.Text = "2"
+                                                                 End Sub, previewed)
+        Assert.Equal({"mo.txt"}, Ui.OnDisk(dir))
+        Assert.Equal({"削除する文字数、または、位置を正しく設定しなおしてください。", "実行してもよろしいですか？", "削除する文字数、または、位置を正しく設定しなおしてください。"}, result.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub DatePresetInsertsTheUpdateDateOnFreshSettings()
+        Dim dir As String = Ui.NewFolder("a.txt")
+        File.SetLastWriteTime(Path.Combine(dir, "a.txt"), New DateTime(2024, 3, 5, 10, 0, 0))
+        Dim previewed As List(Of String) = Nothing
+        Run(dir, CCommon.GE_TAB_INDEX.INSERT, Sub(frm)
+                                                  frm.rbtInsertPreset.Checked = True
+                                                  frm.cmbInsertPreset.SelectedIndex = 2
+                                                  frm.cmbInsertPos.SelectedIndex = 0
+                                              End Sub, previewed)
+        Assert.Equal({"20240305a.txt"}, Ui.OnDisk(dir))
+    End Sub
+
+    <Fact>
     Public Sub NumberingAddsSequenceNumbersAndCanDropOldOnes()
         Dim dir As String = Ui.NewFolder("a.txt", "b7.txt")
         Dim previewed As List(Of String) = Nothing
@@ -157,7 +184,7 @@ Public Class RenameTests
     <Fact>
     Public Sub EditingANameInTheListRenamesTheFile()
         Dim dir As String = Ui.NewFolder("old.txt", "taken.txt")
-        Ui.Run(Sub(ui)
+        Dim result As Ui = Ui.Run(Sub(ui)
                    Dim frm As frmMain = Ui.NewMain()
                    Ui.Import(frm, dir)
                    Dim item As ListViewItem = frm.lstFileData.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "old")
@@ -165,9 +192,17 @@ Public Class RenameTests
                    Dim taken As New LabelEditEventArgs(item.Index, "taken")
                    Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", taken)
                    Assert.True(taken.CancelEdit)
+                   For Each refused As String In {"", "sub/new"}
+                       Dim edit As New LabelEditEventArgs(item.Index, refused)
+                       Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", edit)
+                       Assert.True(edit.CancelEdit)
+                   Next
+                   Assert.Equal(Keys.Delete, frm.tsmClearCtxt.ShortcutKeys)
                    Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", New LabelEditEventArgs(item.Index, "new"))
                End Sub)
         Assert.Equal({"new.txt", "taken.txt"}, Ui.OnDisk(dir))
+        Assert.Empty(Directory.GetDirectories(dir))
+        Assert.Equal({"ファイル名に使用出来ない文字が含まれています。"}, result.Messages)
     End Sub
 
 End Class

@@ -38,14 +38,15 @@ Public Class CDeleteFileName
             beforeFileName = lvitm.SubItems(0).Text
             ' Adding 1 lets delPosNum be checked as 1-based. For example, "abcde" gives 6:
             ' position 2 with count 4 passes and leaves "a", but position 3 with count 4 is
-            ' rejected because 7 > 6.
+            ' rejected because 7 > 6. Counted from the end, the count may not pass the position.
             Dim stringLength As Integer = beforeFileName.Length + 1
 
             '削除する位置の指定がある場合、文字数と位置を比較する
             If deleteConf.isDelPos Then
                 If stringLength <= deleteConf.delPosNum OrElse _
                     stringLength <= deleteConf.delCnt OrElse _
-                    stringLength < (deleteConf.delPosNum + deleteConf.delCnt) Then
+                    stringLength < (deleteConf.delPosNum + deleteConf.delCnt) OrElse _
+                    (deleteConf.isDelBtm AndAlso deleteConf.delPosNum < deleteConf.delCnt) Then
                     ' A single item reports the error. In a batch, an out-of-range item is skipped
                     ' as success so the others still run.
                     If itemsCount = 1 Then
@@ -97,7 +98,8 @@ Public Class CDeleteFileName
             If deleteConf.isDelPos Then
                 If stringLength <= deleteConf.delPosNum OrElse _
                     stringLength <= deleteConf.delCnt OrElse _
-                    stringLength < (deleteConf.delPosNum + deleteConf.delCnt) Then
+                    stringLength < (deleteConf.delPosNum + deleteConf.delCnt) OrElse _
+                    (deleteConf.isDelBtm AndAlso deleteConf.delPosNum < deleteConf.delCnt) Then
                     If itemsCount = 1 Then
                         Me.errorMessage = MC_sMSG_ERR_DEL_POS_OVER
                         Return CCommon.GE_RETURN_CHANGE_FILE.RETURN_ERROR

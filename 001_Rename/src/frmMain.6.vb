@@ -150,6 +150,15 @@ Partial Public Class frmMain
         '新しい値がある場合
         If Not e.Label Is Nothing Then
             lvEditTarget = CType(sender, ListView)
+            '空の名前、ファイル名に使用出来ない文字を含む名前ならcancel
+            If e.Label.Length = 0 OrElse CPathUtil.hasInvalidFileNameChars(e.Label) Then
+                If e.Label.Length > 0 Then
+                    showErrorMessage(MC_sMSG_ERR_INVALID_FILE_NAME_CHARS)
+                End If
+                _undoShortcutKeys()
+                e.CancelEdit = True
+                Exit Sub
+            End If
             ' Both full paths are derived from the focused item, which is the item being edited.
             prevName = CCommon.makeFilePath(lvEditTarget.FocusedItem)
             aftername = CCommon.makeFilePath(e.Label, lvEditTarget.FocusedItem)

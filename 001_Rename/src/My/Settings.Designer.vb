@@ -742,7 +742,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("yyyyMMdd")>  _
         Public Property formatDateTime() As String
             Get
                 Return CType(Me("formatDateTime"),String)
