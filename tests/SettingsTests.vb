@@ -106,6 +106,12 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub HelpFileIsBesideTheProgram()
+        Dim help As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(frmMain).Assembly.CodeBase).LocalPath), "Rename.chm")
+        Assert.Equal("ITSF", System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(help), 0, 4))
+    End Sub
+
+    <Fact>
     Public Sub HelpWithoutItsFileDoesNothing()
         Dim result As Ui = Ui.Run(Sub(ui)
                                       Dim frm As frmMain = Ui.NewMain()
