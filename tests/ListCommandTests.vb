@@ -30,12 +30,6 @@ Public Class ListCommandTests
         Assert.Equal(3, Directory.GetFiles(dir).Length)
     End Sub
 
-    ''' <summary>Whether the screen shows text in a column of a row of the list.</summary>
-    Friend Shared Function Shows(ByVal frm As frmMain, ByVal item As ListViewItem, ByVal column As Integer) As Boolean
-        Dim x As Integer = frm.lstFileData.Columns.Cast(Of ColumnHeader).Take(column).Sum(Function(c) c.Width)
-        Return Ui.Drawn(frm.lstFileData, New Rectangle(x, item.Bounds.Y, frm.lstFileData.Columns(column).Width, item.Bounds.Height))
-    End Function
-
     <Fact>
     Public Sub RowsPutBackByListUndoAndAFailedSearchShowEveryColumn()
         Dim dir As String = Ui.NewFolder("a.txt", "b.txt")
@@ -48,7 +42,7 @@ Public Class ListCommandTests
                    frm.txtSearchString.Text = "zzz"
                    frm.btnSearch.PerformClick()
                    Assert.Equal({"a.txt", "b.txt"}, Ui.Names(frm))
-                   Assert.All(frm.lstFileData.Items.Cast(Of ListViewItem), Sub(i) Assert.True(Shows(frm, i, 1) AndAlso Shows(frm, i, 3)))
+                   Assert.All(frm.lstFileData.Items.Cast(Of ListViewItem), Sub(i) Assert.True(Ui.Shows(frm, i, 1) AndAlso Ui.Shows(frm, i, 3)))
                End Sub, DialogResult.Yes)
     End Sub
 

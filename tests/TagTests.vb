@@ -48,7 +48,6 @@ Public Class TagTests
         TagFiles.WriteJpeg(Path.Combine(dir, "img.jpg"), New SortedDictionary(Of Integer, String) From {
                                {&H10E, "Sunset"}, {&H10F, "Canon"}, {&H110, "EOS-1D"}, {&H131, "Firmware"}, {&H13B, "Taro"}}, "2020:05:06 07:08:09")
         RunTagTab(dir, Sub(frm)
-                           Rename.My.MySettings.Default.formatDateTime = "yyyyMMdd"
                            frm.cmbTargetFile.SelectedIndex = CCommon.GE_TARGET_FILE_CMB_INDEX.EXIF
                            frm.txtNameFromTag.Text = CCommon.GC_TAG_NAME_MAKE & "-" & CCommon.GC_TAG_NAME_MODEL & "-" & CCommon.GC_TAG_NAME_IMAGEDESCRIPTION & "-" &
                                CCommon.GC_TAG_NAME_CREATORTOOL & "-" & CCommon.GC_TAG_NAME_ARTIST & "-" & CCommon.GC_TAG_NAME_DATETIMEORIGINAL

@@ -89,6 +89,12 @@ Friend Class Ui
         End Using
     End Function
 
+    ''' <summary>Whether the screen shows text in a column of a row of the main window's list.</summary>
+    Public Shared Function Shows(ByVal frm As Rename.frmMain, ByVal item As ListViewItem, ByVal column As Integer) As Boolean
+        Dim x As Integer = frm.lstFileData.Columns.Cast(Of ColumnHeader).Take(column).Sum(Function(c) c.Width)
+        Return Drawn(frm.lstFileData, New Rectangle(x, item.Bounds.Y, frm.lstFileData.Columns(column).Width, item.Bounds.Height))
+    End Function
+
     ''' <summary>Calls a private member of an object.</summary>
     Public Shared Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args As Object()) As Object
         Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)

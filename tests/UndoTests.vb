@@ -40,7 +40,7 @@ Public Class UndoTests
                    Assert.True(restarted.btnExecUndo.Enabled)
                    restarted.btnExecUndo.PerformClick()
                    Assert.Equal("a", restarted.lstFileData.Items(0).Text)
-                   Assert.True(ListCommandTests.Shows(restarted, restarted.lstFileData.Items(0), 1))
+                   Assert.True(Ui.Shows(restarted, restarted.lstFileData.Items(0), 1))
                    Assert.False(restarted.btnExecUndo.Enabled)
                End Sub, DialogResult.Yes)
         Assert.Equal({1, 1}, listed)
