@@ -176,17 +176,24 @@ Public Class CID3
                                     'ID3情報があるか読み込む
                                     If fs.Length <= 128 Then
                                         result = False
+                                    Else
+                                        fs.Seek(-128, SeekOrigin.End)
+                                        For index As Integer = 0 To 127
+                                            _buffer(index) = Convert.ToByte(fs.ReadByte)
+                                        Next index
                                     End If
-
-                                    fs.Seek(-128, SeekOrigin.End)
-                                    For index As Integer = 0 To 127
-                                        _buffer(index) = Convert.ToByte(fs.ReadByte)
-                                    Next index
                                 End If
                             End If
                         Else
-                            '新規ID3v2を書き込むケース
-                            result = False
+                            '新規ID3v2を書き込むケース（ID3v2 が読めない場合も、末尾の ID3v1 のタイトルを書き込む）
+                            If fs.Length <= 128 Then
+                                result = False
+                            Else
+                                fs.Seek(-128, SeekOrigin.End)
+                                For index As Integer = 0 To 127
+                                    _buffer(index) = Convert.ToByte(fs.ReadByte)
+                                Next index
+                            End If
                         End If
 
                     End Using
@@ -196,12 +203,12 @@ Public Class CID3
                     'ID3情報があるか読み込む
                     If fs.Length <= 128 Then
                         result = False
+                    Else
+                        fs.Seek(-128, SeekOrigin.End)
+                        For index As Integer = 0 To 127
+                            _buffer(index) = Convert.ToByte(fs.ReadByte)
+                        Next index
                     End If
-
-                    fs.Seek(-128, SeekOrigin.End)
-                    For index As Integer = 0 To 127
-                        _buffer(index) = Convert.ToByte(fs.ReadByte)
-                    Next index
                 End If
 
             Finally
@@ -225,7 +232,7 @@ Public Class CID3
         End If
 
         '書き込み準備
-        Dim totalCount As Integer = Encoding.GetEncoding("Shift_Jis").GetByteCount(title)
+        Dim totalCount As Integer = Encoding.Default.GetByteCount(title)
         ' The title field holds 30 bytes. Longer titles are refused rather than truncated.
         If totalCount > 30 Then
             Return False
@@ -233,7 +240,8 @@ Public Class CID3
 
         Dim sb As New StringBuilder
         sb.Append(title)
-        ' Pads to 30 bytes: "あい" is 4 bytes in Shift_JIS, so 26 spaces follow.
+        ' Pads to 30 bytes in the encoding the title is written in: "あい" is 4 bytes in Shift_JIS,
+        ' so 26 spaces follow.
         For index As Integer = 1 To 30 - totalCount
             sb.Append(" ")
         Next index

@@ -268,7 +268,7 @@ Public Class CID3v2
                 ' after its header can be copied into the new frame.
                 titleFrame = oldFileHeader.GetRange(Convert.ToInt32(Me._tagWriteInfo.titlePos), Me._tagWriteInfo.titleSize + 6)
             Else
-                titleFrame = oldFileHeader.GetRange(Convert.ToInt32(Me._tagWriteInfo.titlePos), Me._tagWriteInfo.titleSize + 10)
+                titleFrame = oldFileHeader.GetRange(Convert.ToInt32(Me._tagWriteInfo.titlePos), Me._tagWriteInfo.titleSize + 10 + Me._tagWriteInfo.addTitleSize)
             End If
 
             'Tagフレーム生成
@@ -307,7 +307,7 @@ Public Class CID3v2
                 Dim newSize(3) As Byte
                 ' This is the same conversion with all four bytes kept, so 300 is written as 00 00
                 ' 01 2C.
-                newSize = BitConverter.GetBytes(compSize)
+                newSize = BitConverter.GetBytes(compSize + Me._tagWriteInfo.addTitleSize)
                 ReDim Preserve newSize(3)
                 Array.Reverse(newSize)
                 newTitleFrame.AddRange(newSize)
@@ -332,7 +332,7 @@ Public Class CID3v2
                 newTitleFrame.AddRange(Text.Encoding.Default.GetBytes(MC_TITLE_VERSION_ELSE.ToCharArray))
 
                 'サイズ
-                newTitleFrame.AddRange(CCommon.setSynchSafeSize(compSize))
+                newTitleFrame.AddRange(CCommon.setSynchSafeSize(compSize + Me._tagWriteInfo.addTitleSize))
 
                 'Flag格納
                 newTitleFrame.AddRange(titleFrame.GetRange(8, 2).ToArray)
@@ -350,10 +350,10 @@ Public Class CID3v2
             If Me._tagHeader.version = 2 Then
                 ' titlePos is an absolute stream position. It works as an index here because
                 ' oldFileHeader starts at file offset 0. The removed length is the frame header (6
-                ' bytes in 2.2, 10 otherwise) plus titleSize.
+                ' bytes in 2.2, 10 otherwise) plus titleSize and the addendum bytes (addTitleSize).
                 oldFileHeader.RemoveRange(Convert.ToInt32(Me._tagWriteInfo.titlePos), Me._tagWriteInfo.titleSize + 6)
             Else
-                oldFileHeader.RemoveRange(Convert.ToInt32(Me._tagWriteInfo.titlePos), Me._tagWriteInfo.titleSize + 10)
+                oldFileHeader.RemoveRange(Convert.ToInt32(Me._tagWriteInfo.titlePos), Me._tagWriteInfo.titleSize + 10 + Me._tagWriteInfo.addTitleSize)
             End If
 
             '変数でない場合はコンパイラからの指摘で0が代入されるが値がそれ以降に再セットされる
@@ -529,13 +529,13 @@ Public Class CID3v2
             Me.readByteUnsync()
             Me._tagExtHeader.flag.isCRC = flagBoolArray(7)
 
-            '拡張ヘッダより前の現在のパディングサイズ
-            Dim strPaddingSize As String = Text.Encoding.Default.GetString(Me.readBytesUnsync(4), 0, 4)
+            '拡張ヘッダより前の現在のパディングサイズ（4 バイトの big-endian 整数を 16 進文字列にして読む）
+            Dim strPaddingSize As String = BitConverter.ToString(Me.readBytesUnsync(4)).Replace("-", "")
             Me._tagExtHeader.paddingSize = Convert.ToInt32(strPaddingSize, 16)
 
             'CRCフラグがあればCRCを取得
             If Me._tagExtHeader.flag.isCRC Then
-                Dim strDataCRC As String = Text.Encoding.Default.GetString(Me.readBytesUnsync(4), 0, 4)
+                Dim strDataCRC As String = BitConverter.ToString(Me.readBytesUnsync(4)).Replace("-", "")
                 Me._tagExtHeader.dataCRC = Convert.ToInt32(strDataCRC, 16)
             End If
 
@@ -555,8 +555,8 @@ Public Class CID3v2
 
                 'CRCフラグがあればCRCを取得
                 If Me._tagExtHeader.flag.isCRC Then
-                    Dim strDataCRC As String = Text.Encoding.Default.GetString(Me.readBytesUnsync(5), 0, 5)
-                    Me._tagExtHeader.dataCRC = Convert.ToInt32(strDataCRC, 16)
+                    ' 2.4 stores the 32-bit CRC as a 5-byte synchsafe integer.
+                    Me._tagExtHeader.dataCRC = CCommon.getSynchSafeSize(Array.ConvertAll(Me.readBytesUnsync(5), Function(b) CInt(b)), False)
                 End If
 
                 'restrictionsフラグがあればフラグを取得
@@ -697,19 +697,22 @@ Public Class CID3v2
             End If
 
             ' Compression, encryption and grouping each add bytes after the frame header (4, 1 and
-            ' 1) that are counted in the frame size. They are subtracted here, and for the title
-            ' frame their total goes into addTitleSize so writeID3v2 can copy them back.
+            ' 1) that are counted in the frame size. They are skipped and subtracted here, and for
+            ' the title frame their total goes into addTitleSize so writeID3v2 can copy them back.
             If tagFrameHead.formatFlag.isCompression Then
+                Me.readBytesUnsync(4)
                 tagFrameHead.frameSize -= 4
                 If tagFrameHead.frameID.Equals(strID3tagID) Then Me._tagWriteInfo.addTitleSize += 4
             End If
 
             If tagFrameHead.formatFlag.isEncryption Then
+                Me.readBytesUnsync(1)
                 tagFrameHead.frameSize -= 1
                 If tagFrameHead.frameID.Equals(strID3tagID) Then Me._tagWriteInfo.addTitleSize += 1
             End If
 
             If tagFrameHead.formatFlag.isGrouping Then
+                Me.readBytesUnsync(1)
                 tagFrameHead.frameSize -= 1
                 If tagFrameHead.frameID.Equals(strID3tagID) Then Me._tagWriteInfo.addTitleSize += 1
             End If
@@ -859,7 +862,8 @@ Public Class CID3v2
 
         End If
         'Year
-
+        ' 2.4 replaced the year frame with the recording time frame TDRC.
+        If Me._tagHeader.version = 4 AndAlso Not Me._frameTable.ContainsKey(strYearFrameID) Then strYearFrameID = "TDRC"
         If Me._frameTable.ContainsKey(strYearFrameID) OrElse (Me._tagHeader.version = 4 AndAlso Me._frameTable.ContainsKey("TDRC")) Then
 
             Dim frameData As List(Of Byte) = CType(Me._frameTable.Item(strYearFrameID), List(Of Byte))
@@ -888,6 +892,7 @@ Public Class CID3v2
 
             Dim frameData As List(Of Byte) = CType(Me._frameTable.Item(strCommentFrameID), List(Of Byte))
             Dim nullPosition As Integer = 0
+            Dim charSize As Integer = 1
             Dim textEncode As Encoding = Nothing
             ' The BOM test below uses index 4 because bytes 1 to 3 hold the language code.
             Select Case Convert.ToInt32(frameData(0))
@@ -897,8 +902,10 @@ Public Class CID3v2
                     Else
                         textEncode = Encoding.GetEncoding("utf-16")
                     End If
+                    charSize = 2
                 Case 2
                     textEncode = Encoding.GetEncoding("unicodeFFFE")
+                    charSize = 2
                 Case 3
                     textEncode = Encoding.GetEncoding("utf-8")
                 Case Else
@@ -906,16 +913,14 @@ Public Class CID3v2
             End Select
 
             ' After the encoding byte and the three language bytes are dropped, the loop counts up
-            ' to and including the first zero byte and removes that description. Example: 00 L L L
-            ' 00 'h' 'i' leaves 'h' 'i'. With no zero byte the whole remainder is removed and the
-            ' comment is empty.
+            ' to and including the first null character (one zero byte, or two at an even offset
+            ' in UTF-16) and removes that description. Example: 00 L L L 00 'h' 'i' leaves 'h'
+            ' 'i'. With no null character the whole remainder is removed and the comment is empty.
             frameData.RemoveRange(0, 4)
-            For Each str As Byte In frameData
-                If Convert.ToChar(str).Equals(ControlChars.NullChar) Then
-                    nullPosition += 1
+            For index As Integer = 0 To frameData.Count - 1 Step charSize
+                nullPosition = Math.Min(index + charSize, frameData.Count)
+                If frameData(index) = 0 AndAlso frameData(nullPosition - 1) = 0 Then
                     Exit For
-                Else
-                    nullPosition += 1
                 End If
             Next
             frameData.RemoveRange(0, nullPosition)
@@ -993,11 +998,11 @@ Public Class CID3v2
             For i As Integer = 0 To charArray.Length - 1
 
                 'Start genre
-                If charArray(i).Equals(Convert.ToChar("(")) Then
+                Do While i < charArray.Length AndAlso charArray(i).Equals(Convert.ToChar("("))
                     sbBuf = New StringBuilder
                     ' The inner loop also advances the outer index i, so after a group i points
-                    ' just past ")". A missing ")" runs i to the end, and the length check below
-                    ' then stops the scan.
+                    ' just past ")", where the next group may start at once. A missing ")" runs i
+                    ' to the end, and the length check below then stops the scan.
                     For i2 As Integer = i To charArray.Length - 1
                         If charArray(i2).Equals(Convert.ToChar(")")) Then
                             sbBuf.Append(charArray(i2))
@@ -1010,7 +1015,7 @@ Public Class CID3v2
                     Next
                     genreArray.Add(System.Text.RegularExpressions.Regex.Replace(sbBuf.ToString, "\(|\)", ""))
                     sbBuf = Nothing
-                End If
+                Loop
 
                 If i.Equals(charArray.Length) Then
                     Exit For
@@ -1128,7 +1133,8 @@ Public Class CID3v2
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function isReadFrameID(ByVal frameID As String) As Boolean
-        ' Only these seven IDs are stored in _frameTable; all other frames are skipped with Seek.
+        ' Only these seven IDs (and TDRC in 2.4) are stored in _frameTable; all other frames are
+        ' skipped with Seek.
         If Me._tagHeader.version = 2 Then
             If frameID.Equals(MC_TITLE_VERSION_2) Then Return True
             If frameID.Equals(MC_ARTIST_VERSION_2) Then Return True
@@ -1143,6 +1149,7 @@ Public Class CID3v2
             If frameID.Equals(MC_ARTIST_VERSION_ELSE) Then Return True
             If frameID.Equals(MC_ALBUM_VERSION_ELSE) Then Return True
             If frameID.Equals(MC_YEAR_VERSION_ELSE) Then Return True
+            If Me._tagHeader.version = 4 AndAlso frameID.Equals("TDRC") Then Return True
             If frameID.Equals(MC_COMMENT_VERSION_ELSE) Then Return True
             If frameID.Equals(MC_TRACK_NO_VERSION_ELSE) Then Return True
             If frameID.Equals(MC_GENRE_VERSION_ELSE) Then Return True
