@@ -85,15 +85,20 @@ Public Class ListCommandTests
     Public Sub OpeningAFileStartsItAndTheListFollowsTheFilesItMakes()
         Dim dir As String = Ui.NewFolder()
         Dim script As String = Path.Combine(dir, "make.sh")
+        Dim late As String = Path.Combine(dir, "late.sh")
         File.WriteAllText(script, "#!/bin/sh" & vbLf & "sleep 0.5" & vbLf & "touch """ & Path.Combine(dir, "made.txt") & """" & vbLf)
-        Process.Start("chmod", "+x " & script).WaitForExit()
+        File.WriteAllText(late, "#!/bin/sh" & vbLf & "sleep 1.5" & vbLf & "touch """ & Path.Combine(dir, "late.txt") & """" & vbLf)
+        Process.Start("chmod", "+x " & script & " " & late).WaitForExit()
         Ui.Run(Sub(ui)
                    Dim frm As frmMain = Ui.NewMain()
                    Ui.Import(frm, dir)
+                   ' A second file opened while the first runs: each new file is listed once.
                    SelectOnly(frm, "make.sh")
                    frm.tsmProcStartCtxt.PerformClick()
-                   Ui.Pump(2500)
-                   Assert.Equal({"made.txt", "make.sh"}, Ui.Names(frm))
+                   SelectOnly(frm, "late.sh")
+                   frm.tsmProcStartCtxt.PerformClick()
+                   Ui.Pump(3000)
+                   Assert.Equal({"late.sh", "late.txt", "made.txt", "make.sh"}, Ui.Names(frm))
                End Sub)
     End Sub
 

@@ -183,10 +183,17 @@ Public Class RenameTests
 
     <Fact>
     Public Sub EditingANameInTheListRenamesTheFile()
-        Dim dir As String = Ui.NewFolder("old.txt", "taken.txt")
+        Dim dir As String = Ui.NewFolder("old.txt", "taken.txt", "lost.txt")
         Dim result As Ui = Ui.Run(Sub(ui)
                    Dim frm As frmMain = Ui.NewMain()
                    Ui.Import(frm, dir)
+                   ' A file gone from the disk cannot be renamed: the error is shown and the edit cancelled.
+                   File.Delete(Path.Combine(dir, "lost.txt"))
+                   Dim lost As ListViewItem = frm.lstFileData.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "lost")
+                   frm.lstFileData.FocusedItem = lost
+                   Dim moved As New LabelEditEventArgs(lost.Index, "found")
+                   Ui.CallPrivate(frm.lstFileData, "OnAfterLabelEdit", moved)
+                   Assert.True(moved.CancelEdit)
                    Dim item As ListViewItem = frm.lstFileData.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "old")
                    frm.lstFileData.FocusedItem = item
                    Dim taken As New LabelEditEventArgs(item.Index, "taken")
@@ -202,7 +209,8 @@ Public Class RenameTests
                End Sub)
         Assert.Equal({"new.txt", "taken.txt"}, Ui.OnDisk(dir))
         Assert.Empty(Directory.GetDirectories(dir))
-        Assert.Equal({"ファイル名に使用出来ない文字が含まれています。"}, result.Messages)
+        Assert.Equal(2, result.Messages.Count)
+        Assert.Equal("ファイル名に使用出来ない文字が含まれています。", result.Messages(1))
     End Sub
 
 End Class

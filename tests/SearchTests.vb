@@ -8,6 +8,8 @@ Public Class SearchTests
         Dim result As Ui = Ui.Run(Sub(ui)
                                       Dim frm As frmMain = Ui.NewMain()
                                       Ui.Import(frm, dir)
+                                      ' An empty extension box (as a saved setting can leave it) filters by name alone.
+                                      frm.txtExtension.Text = ""
                                       frm.txtSearchString.Text = "photo*"
                                       frm.btnSearch.PerformClick()
                                       Assert.Equal({"photo1.jpg", "photo2.png"}, Ui.Names(frm))

@@ -10,7 +10,7 @@ Public Class UndoTests
     End Sub
 
     <Fact>
-    Public Sub UndoDialogListsBothRenamesAfterARestartAndUndoesThem()
+    Public Sub UndoDialogListsEachRunAfterARestartAndUndoesThem()
         Dim dir As String = Ui.NewFolder("a.txt")
         Dim listed As New List(Of Integer)
         Ui.Run(Sub(ui)
@@ -21,12 +21,22 @@ Public Class UndoTests
                                                                  frm.txtRepBefore.Text = "b"
                                                                  frm.txtRepAfter.Text = "c"
                                                              End Sub)
+                   Rename(frm, CCommon.GE_TAB_INDEX.REPLACE, Sub()
+                                                                 frm.txtRepBefore.Text = "c"
+                                                                 frm.txtRepAfter.Text = "d"
+                                                             End Sub)
                    frm.Close()
-                   Assert.Equal({"c.txt"}, Ui.OnDisk(dir))
+                   Assert.Equal({"d.txt"}, Ui.OnDisk(dir))
 
                    ui.OnDialog = Sub(f)
                                      Dim undo As frmUndo = DirectCast(f, frmUndo)
                                      listed.Add(undo.lstUndoData.Items.Count)
+                                     ' A click that comes while a run's rows are being listed is not taken
+                                     ' (a mouse click reaches only an enabled button; Mono's PerformClick does not ask).
+                                     undo.BeginInvoke(New MethodInvoker(Sub() If undo.btnBack.Enabled Then undo.btnBack.PerformClick()))
+                                     undo.btnBack.PerformClick()
+                                     listed.Add(undo.lstUndoData.Items.Count)
+                                     Assert.Equal("2/3", undo.tssLblCount.Text)
                                      undo.btnBack.PerformClick()
                                      listed.Add(undo.lstUndoData.Items.Count)
                                      Assert.False(undo.btnBack.Enabled)
@@ -43,7 +53,7 @@ Public Class UndoTests
                    Assert.True(Ui.Shows(restarted, restarted.lstFileData.Items(0), 1))
                    Assert.False(restarted.btnExecUndo.Enabled)
                End Sub, DialogResult.Yes)
-        Assert.Equal({1, 1}, listed)
+        Assert.Equal({1, 1, 1}, listed)
         Assert.Equal({"a.txt"}, Ui.OnDisk(dir))
     End Sub
 

@@ -64,6 +64,10 @@ Public Class CChangeTagInfo
                                 If System.IO.File.Exists(buckUpFilePath) = True Then
                                     System.IO.File.Delete(buckUpFilePath)
                                 End If
+                                If beChangeNormal = True Then
+                                    System.IO.File.SetAttributes(filePath, _
+                                                            System.IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
+                                End If
                                 Return CCommon.GE_RETURN_CHANGE_FILE.RETURN_SUCCESS
                             End If
                             Me.saveChangeTagInfo(filePath, id3.title, lvitm.SubItems(0).Text)
@@ -80,12 +84,12 @@ Public Class CChangeTagInfo
                             End If
                             beforeFileName = lvitm.SubItems(0).Text
                             afterFileName = id3.makeChangeFileName(tagInfoConfig.changeName)
-                            ' The file-name token in the template is replaced by the current name.
-                            ' The replacement ignores case.
+                            ' The file-name token in the template is replaced by the current name
+                            ' (its "$" doubled, so it is taken as text). The replacement ignores case.
                             If afterFileName.Contains(CCommon.GC_TAG_NAME_FILENAME) Then
                                 afterFileName = Regex.Replace(afterFileName, _
                                                               CCommon.GC_TAG_NAME_FILENAME, _
-                                                              beforeFileName, _
+                                                              beforeFileName.Replace("$", "$$"), _
                                                               RegexOptions.IgnoreCase)
                             End If
                             '不正な文字を含む場合は終了
@@ -125,7 +129,7 @@ Public Class CChangeTagInfo
                         If afterFileName.Contains(CCommon.GC_TAG_NAME_FILENAME) Then
                             afterFileName = Regex.Replace(afterFileName, _
                                                           CCommon.GC_TAG_NAME_FILENAME, _
-                                                          beforeFileName, _
+                                                          beforeFileName.Replace("$", "$$"), _
                                                           RegexOptions.IgnoreCase)
                         End If
                         '不正な文字を含む場合は終了
@@ -155,7 +159,7 @@ Public Class CChangeTagInfo
                         If afterFileName.Contains(CCommon.GC_TAG_NAME_FILENAME) Then
                             afterFileName = Regex.Replace(afterFileName, _
                                                           CCommon.GC_TAG_NAME_FILENAME, _
-                                                          beforeFileName, _
+                                                          beforeFileName.Replace("$", "$$"), _
                                                           RegexOptions.IgnoreCase)
                         End If
                         '不正な文字を含む場合は終了
@@ -186,7 +190,7 @@ Public Class CChangeTagInfo
                         If afterFileName.Contains(CCommon.GC_TAG_NAME_FILENAME) Then
                             afterFileName = Regex.Replace(afterFileName, _
                                                           CCommon.GC_TAG_NAME_FILENAME, _
-                                                          beforeFileName, _
+                                                          beforeFileName.Replace("$", "$$"), _
                                                           RegexOptions.IgnoreCase)
                         End If
                         '不正な文字を含む場合は終了

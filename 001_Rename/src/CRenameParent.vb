@@ -700,6 +700,9 @@ Public Class CRenameParent
                 ' A failed tag write skips the file with no log entry. A batch where every write
                 ' fails therefore ends in the warning.
                 If Not mp3.writeID3(beforeTitle) Then
+                    If isReadOnliy = True Then
+                        IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
+                    End If
                     Continue For
                 End If
 

@@ -368,11 +368,11 @@ Public Class ListView_EX2
         End If
         'ショートカット,アイコン,実行ファイル
         Select Case True
-            ' These types carry their own icons, so they are cached per file name. The comparison
-            ' is case-sensitive, so ".EXE" is cached by extension instead.
-            Case String.Equals(extension, ".exe"), _
-                    String.Equals(extension, ".lnk"), _
-                    String.Equals(extension, ".ico")
+            ' These types carry their own icons, so they are cached per file name, whatever the
+            ' case of the extension.
+            Case String.Equals(extension, ".exe", StringComparison.OrdinalIgnoreCase), _
+                    String.Equals(extension, ".lnk", StringComparison.OrdinalIgnoreCase), _
+                    String.Equals(extension, ".ico", StringComparison.OrdinalIgnoreCase)
                 Dim fileName As String = IO.Path.GetFileName(filepath)
                 If MyBase.SmallImageList.Images.ContainsKey(fileName) = False Then
                     ico = Ralvolix.Common.CWin32API.getExtractAssociatedIcon(filepath)

@@ -180,8 +180,16 @@ Partial Public Class frmMain
                     Exit Sub
                 Else
                     ' The file is renamed on disk before the edit is accepted. The new label then
-                    ' stays because CancelEdit is left False.
-                    My.Computer.FileSystem.MoveFile(prevName, aftername)
+                    ' stays because CancelEdit is left False. A file that cannot be moved shows
+                    ' the error and cancels the edit.
+                    Try
+                        My.Computer.FileSystem.MoveFile(prevName, aftername)
+                    Catch ex As Exception
+                        showErrorMessage(ex.Message)
+                        _undoShortcutKeys()
+                        e.CancelEdit = True
+                        Exit Sub
+                    End Try
                 End If
 
             End If

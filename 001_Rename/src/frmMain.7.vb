@@ -480,10 +480,10 @@ Partial Public Class frmMain
 
         ' ファイルを取り込む
         Try
-            ' Only UnauthorizedAccessException is caught. If GetFiles throws, this folder
-            ' contributes nothing. If GetDirectories throws, this folder's files are already
-            ' added but its subfolders are skipped silently. Other exception types leave this
-            ' method.
+            ' UnauthorizedAccessException and IOException (a path too long, a folder gone) are
+            ' caught. If GetFiles throws, this folder contributes nothing. If GetDirectories
+            ' throws, this folder's files are already added but its subfolders are skipped
+            ' silently.
             For Each fileName In System.IO.Directory.GetFiles(rootPath)
 
                 If CCommon.cancelButtonDown = True Then
@@ -552,6 +552,8 @@ Partial Public Class frmMain
 
         Catch ex As System.UnauthorizedAccessException
             ' 未処理
+        Catch ex As System.IO.IOException
+            ' 未処理
         End Try
 
     End Sub
@@ -563,8 +565,8 @@ Partial Public Class frmMain
         Dim folderPath As String = rootPath
 
         ' The depth is the number of path segments, e.g. "C:\Data\Photos" splits into 3. A
-        ' trailing separator adds an empty segment, so "C:\Data\" also counts 3.
-        Dim strSplit() As String = folderPath.Split(System.IO.Path.DirectorySeparatorChar)
+        ' trailing separator is dropped first, so "C:\Data\" counts 2 like "C:\Data".
+        Dim strSplit() As String = folderPath.TrimEnd(System.IO.Path.DirectorySeparatorChar).Split(System.IO.Path.DirectorySeparatorChar)
         Dim fileLayer As Integer = strSplit.Length()
 
         ' With rootLayered 0 the absolute count is returned. Otherwise the depth is relative
@@ -612,6 +614,11 @@ Partial Public Class frmMain
             Next
 
             Me.lstFileData.Items.AddRange(listViewItemList.ToArray())
+            ' Arguments that are all folders or missing paths leave the list empty.
+            If Me.lstFileData.Items.Count = 0 Then
+                Me.disableEnable_Menu(ME_MENU_ENABLE_INDEX.ENABLE_START)
+                Exit Sub
+            End If
 
             Me.disableEnable_Menu(ME_MENU_ENABLE_INDEX.ENABLE_LIST_MENU_IMP)
             Me.lblAllFileText()
@@ -695,6 +702,8 @@ Partial Public Class frmMain
         ' Only the outer spaces are trimmed. Entries inside the list keep theirs, so ".JPG,
         ' .PNG" yields " .PNG" with a leading space.
         Dim trimEx As String = Trim(Me.txtExtension.Text.ToUpper())
+        ' An empty box means every extension, as ControlValidating writes it.
+        If trimEx.Length = 0 Then trimEx = "*"
 
         ' 2008/07/26
         disableEnable_Btn(False)
@@ -715,7 +724,7 @@ Partial Public Class frmMain
         _undoListViewItemList.Insert(0, New CListViewItemList(Me.lstFileData.Items))
 
         ' An upper-cased, comma-separated list becomes one pattern per entry, e.g. ".JPG,.PNG"
-        ' gives {".JPG", ".PNG"}. An empty box gives a single empty entry.
+        ' gives {".JPG", ".PNG"}. An empty box has become "*" above.
         searchExtension = Split(trimEx, ",")
 
         For Each lvItm As ListViewItem In lstFileData.Items.Cast(Of ListViewItem).ToArray()

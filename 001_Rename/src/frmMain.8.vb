@@ -94,7 +94,11 @@ Partial Public Class frmMain
                     If p Is Nothing = False Then
                         If IO.Directory.Exists(txtFolderPass.Text) Then
                             ' The watcher lives until the started process exits (ProcessExited) or
-                            ' an exception below disposes it.
+                            ' an exception below disposes it. A watcher still running for an
+                            ' earlier file is ended first, and only the last file's exit ends
+                            ' this one.
+                            ProcessExited(_watchedProcess, EventArgs.Empty)
+                            _watchedProcess = p
                             _watcher = New System.IO.FileSystemWatcher
                             With _watcher
                                 .Path = txtFolderPass.Text
@@ -136,7 +140,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ProcessExited(ByVal sender As Object, ByVal e As System.EventArgs)
-        If _watcher Is Nothing = False Then
+        If _watcher Is Nothing = False AndAlso sender Is _watchedProcess Then
             _watcher.EnableRaisingEvents = False
             _watcher.Dispose()
             _watcher = Nothing

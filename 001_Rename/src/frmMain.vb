@@ -108,6 +108,8 @@ Partial Public Class frmMain
 
     ' ファイルシステムウォッチャ
     Private _watcher As System.IO.FileSystemWatcher
+    ' ウォッチャを終了させるプロセス（最後に開いたファイルのもの）
+    Private _watchedProcess As Process
 
     ' 取り消し標準出力先
 

@@ -195,6 +195,9 @@ Public Class frmUndo
                 Me._currentOperationData = _undoChangeData(0)
                 Me.initForm()
                 setLblText(_undoChangeData.Count.ToString)
+                ' The newest remaining run is shown, so there is nothing to go forward to.
+                btnForward.Enabled = False
+                btnBack.Enabled = _undoChangeData.Count > 1
                 ' Undo stays disabled for the failed runs. The message asks the user to discard
                 ' them with the Delete button instead.
                 btnUndo.Enabled = False
@@ -338,6 +341,9 @@ Public Class frmUndo
     Private Sub initForm()
         Dim undoData As New List(Of ListViewItem)
         Dim directoryPath As String = String.Empty
+        ' The form takes no clicks until the list is built, so no other run can start building
+        ' in the middle of this one.
+        Me.Enabled = False
 
         Me.lstUndoData.Items.Clear()
 
@@ -490,8 +496,8 @@ Public Class frmUndo
                         undoData.AddRange(New ListViewItem() {TmpLvItem})
                     End If
                 End If
-                ' DoEvents lets pending window messages, including clicks, be handled between rows
-                ' while the list is being built.
+                ' DoEvents lets pending window messages be handled between rows while the list is
+                ' being built; clicks are not taken, as the form is disabled.
                 Application.DoEvents()
             Next
         ElseIf _currentOperationData.selectedTab = CCommon.GE_TAB_INDEX.TAG Then
@@ -551,6 +557,7 @@ Public Class frmUndo
 
         Me.lstUndoData.ResumeLayout(False)
         Me.lstUndoData.EndUpdate()
+        Me.Enabled = True
 
     End Sub
 
