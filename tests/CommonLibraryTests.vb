@@ -76,6 +76,9 @@ Public Class CommonLibraryTests
         Dim dir As String = Ui.NewFolder()
         Assert.Equal(Path.Combine(dir, "sub", "b.txt"), CPathUtil.getAbsolutePath("sub/b.txt", dir))
         Assert.Equal("sub/b.txt", CPathUtil.getRelativePath(Path.Combine(dir, "sub", "b.txt"), dir))
+        ' "+", "#" and "%" are parts of file names, not URI syntax.
+        Assert.Equal(Path.Combine(dir, "a#1 100%41.txt"), CPathUtil.getAbsolutePath("a#1 100%41.txt", dir))
+        Assert.Equal("a+b #1.txt", CPathUtil.getRelativePath(Path.Combine(dir, "a+b #1.txt"), dir))
     End Sub
 
     <Fact>

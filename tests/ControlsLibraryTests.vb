@@ -64,6 +64,10 @@ Public Class ControlsLibraryTests
                    box.GetType().GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {New System.ComponentModel.CancelEventArgs})
                    Assert.Equal("-5", box.Text)
                    Assert.Equal(Color.Red, box.ForeColor)
+                   ' A minimum above zero: the first digit of a valid value is taken.
+                   Dim tens As NumericTextBox = Shown(New NumericTextBox With {.maxValue = 100, .minValue = 10})
+                   Type(tens, "15")
+                   Assert.Equal("15", tens.Text)
                End Sub)
     End Sub
 
@@ -91,7 +95,8 @@ Public Class ControlsLibraryTests
                    Dim grid As New DataGridView With {.Size = New Size(300, 100), .RowHeadersVisible = False, .AllowUserToAddRows = False}
                    Dim column As New ProgressBarColumn With {.Width = 200, .maximum = 100, .minimum = 0}
                    grid.Columns.Add(column)
-                   grid.Rows.Add(2)
+                   ' The third row's value is never set.
+                   grid.Rows.Add(3)
                    grid.Rows(0).Cells(0).Value = 150
                    grid.Rows(1).Cells(0).Value = 25
                    grid.ClearSelection()
@@ -182,10 +187,11 @@ Public Class ControlsLibraryTests
                    root.Tag = "r"
                    root.Nodes.Add("child").Tag = "c"
                    root.Nodes.Add("second").Tag = "s"
+                   tree.Nodes.Add("other")
                    tree.saveXml(file, True)
                    Dim loaded As New XmlTreeView With {.xmlElementName = "Node", .xmlAttNameText = "text", .xmlAttNameTag = "tag", .xmlPath = file}
                    loaded.loadXml(True)
-                   Assert.Equal({"root"}, loaded.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                   Assert.Equal({"root", "other"}, loaded.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
                    Assert.Equal({"child", "second"}, loaded.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
                    Assert.Equal("c", loaded.Nodes(0).Nodes(0).Tag)
                End Sub)

@@ -73,9 +73,9 @@ Friend Class CListItemComp
 			Case SortListView.SE_COMPARERMODE.TYPE_STRING
 				d = String.Compare(litem1.SubItems(_column).Text, litem2.SubItems(_column).Text)
 			Case SortListView.SE_COMPARERMODE.TYPE_INTEGER
-				' Numeric columns compare by value: "12" against "3" gives 9, so 3 sorts
-				' before 12, unlike text order.
-				d = Integer.Parse(litem1.SubItems(_column).Text) - Integer.Parse(litem2.SubItems(_column).Text)
+				' Numeric columns compare by value: "12" against "3" gives a positive result, so 3
+				' sorts before 12, unlike text order.
+				d = Integer.Parse(litem1.SubItems(_column).Text).CompareTo(Integer.Parse(litem2.SubItems(_column).Text))
 			Case SortListView.SE_COMPARERMODE.TYPE_DATE
 				d = DateTime.Compare(DateTime.Parse(litem1.SubItems(_column).Text), DateTime.Parse(litem2.SubItems(_column).Text))
 

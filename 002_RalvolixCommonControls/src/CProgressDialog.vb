@@ -226,7 +226,7 @@ Public Class CProgressDialog
     ''' </summary>
     Public ReadOnly Property isCancel() As Boolean
         Get
-            Return _isCancel
+            Return isCancelSync
         End Get
     End Property
 
@@ -256,7 +256,7 @@ Public Class CProgressDialog
         End If
 
         Me._isShow = True
-        Me._isCancel = False
+        Me.isCancelSync = False
         Me._startEvent = New Threading.ManualResetEvent(False)
         Me._ownerForm = afrmOwner
 
@@ -285,8 +285,8 @@ Public Class CProgressDialog
         Me._form = New ProgressForm
         Me._form.Text = Me._title
         Me._form.Icon = Me._icon
-        ' The label starts empty. The stored message appears only once message is set again.
-        Me._form.lblMessage.Text = String.Empty
+        ' The label starts with the message stored before show().
+        Me._form.lblMessage.Text = Me._message
         Me._form.lblMessage.Font = Me._messageFont
         ' Minimum and Maximum are set before Value so the value is checked against the new
         ' range.
@@ -423,7 +423,7 @@ Public Class CProgressDialog
     ''' <remarks></remarks>
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' Only raises the flag. The form stays open.
-        Me._isCancel = True
+        Me.isCancelSync = True
     End Sub
 
     ''' <summary>
@@ -436,7 +436,7 @@ Public Class CProgressDialog
         If Me._isClosing = False Then
             ' The close box and Alt+F4 act like Cancel instead of closing the form.
             e.Cancel = True
-            Me._isCancel = True
+            Me.isCancelSync = True
         End If
     End Sub
 

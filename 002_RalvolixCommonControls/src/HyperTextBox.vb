@@ -83,9 +83,9 @@ Public Class HyperTextBox
 		If hasPermitChars(e.KeyChar, Me._permitCharsRegex) = False Then
 			e.Handled = True
 		End If
-		' The byte check counts the whole current Text plus the new character, including any
-		' selected text the character would replace.
-		If hasMaxByteLength(e.KeyChar, Me.Text, Me._maxByteLength) = False Then
+		' The byte check counts the current Text without the selected text the character
+		' replaces, plus the new character.
+		If hasMaxByteLength(e.KeyChar, Me.Text.Remove(Me.SelectionStart, Me.SelectionLength), Me._maxByteLength) = False Then
 			e.Handled = True
 		End If
 	End Sub
@@ -115,7 +115,7 @@ Public Class HyperTextBox
 					Continue For
 				End If
 				'サイズによるチェック
-				If hasMaxByteLength(lchrPaste, Me.Text & lstrPaste, Me._maxByteLength) = False Then
+				If hasMaxByteLength(lchrPaste, Me.Text.Remove(Me.SelectionStart, Me.SelectionLength) & lstrPaste, Me._maxByteLength) = False Then
 					Continue For
 				End If
 

@@ -102,6 +102,8 @@ Public Class NumericTextBox
 	''' <param name="e"></param>
 	''' <remarks></remarks>
 	Private Sub NumericTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+		' Until Validating has stored a colour there is none to put back.
+		If _defaultColor.IsEmpty Then Return
 
 		' 文字色を設定している場合は
 		If _colorDetail = SE_COLOR_DETAIL.FORE_COLOR Then
@@ -222,9 +224,9 @@ Public Class NumericTextBox
 		If hasPermitChars(e.KeyChar, "[0-9\-\.]") = False Then
 			e.Handled = True
 		End If
-		' The range test treats the character as appended to the end of Text, wherever the
-		' caret is.
-		If isValueRange(e.KeyChar, Me.Text, Me._maxValue, Me._minValue) = False Then
+		' The range test treats the character as appended to the end of Text without the
+		' selected text it replaces, wherever the caret is.
+		If isValueRange(e.KeyChar, Me.Text.Remove(Me.SelectionStart, Me.SelectionLength), Me._maxValue, Me._minValue) = False Then
 			e.Handled = True
 		End If
 	End Sub
@@ -254,7 +256,7 @@ Public Class NumericTextBox
 					Continue For
 				End If
 				'数値範囲のチェック
-				If isValueRange(lchrPaste, Me.Text & lstrPaste, Me._maxValue, Me._minValue) = False Then
+				If isValueRange(lchrPaste, Me.Text.Remove(Me.SelectionStart, Me.SelectionLength) & lstrPaste, Me._maxValue, Me._minValue) = False Then
 					Continue For
 				End If
 
@@ -304,18 +306,16 @@ Public Class NumericTextBox
 				Return True
 			End If
 			If CStringUtil.toNumeric("-" & lstrNovTest, ldblValue) = True Then
-				' Both bounds are inclusive.
-				If ldblValue <= adblMaxValue _
-					AndAlso adblMinValue <= ldblValue _
-				Then
+				' The bounds are inclusive. More digits only make a negative value smaller, so
+				' only the minimum can rule it out while it is being typed.
+				If adblMinValue <= ldblValue Then
 					Return True
 				End If
 			End If
 		Else
 			If CStringUtil.toNumeric(lstrNovTest, ldblValue) = True Then
-				If ldblValue <= adblMaxValue _
-					AndAlso adblMinValue <= ldblValue _
-				Then
+				' More digits only make a positive value larger, so only the maximum applies.
+				If ldblValue <= adblMaxValue Then
 					Return True
 				End If
 			End If

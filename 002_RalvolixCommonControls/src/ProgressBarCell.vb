@@ -72,7 +72,7 @@ Public Class ProgressBarCell
                                   ByVal paintParts As System.Windows.Forms.DataGridViewPaintParts)
 
         Dim ln_progress As Integer = 0
-        CStringUtil.toNumeric(value.ToString, ln_progress)
+        CStringUtil.toNumeric(Convert.ToString(value), ln_progress)
         ' Clamp, e.g. range 0..100 with value 150 draws as 100, and -5 draws as 0.
         If ln_progress < minValue Then
             ln_progress = minValue
@@ -115,7 +115,7 @@ Public Class ProgressBarCell
         End If
 
         ' Remove the cell padding from the cell bounds.
-        pRectangleProgress.Offset(cellStyle.Padding.Right, cellStyle.Padding.Top)
+        pRectangleProgress.Offset(cellStyle.Padding.Left, cellStyle.Padding.Top)
         ' Width and height shrink by the total horizontal and vertical padding.
         pRectangleProgress.Width -= cellStyle.Padding.Horizontal
         pRectangleProgress.Height -= cellStyle.Padding.Vertical

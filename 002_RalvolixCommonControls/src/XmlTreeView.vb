@@ -249,11 +249,15 @@ Public Class XmlTreeView
         xmlSetting.Indent = True
         xmlSetting.IndentChars = vbTab
 
-        ' Every top-level node becomes a root element, and XmlWriter rejects a second root, so
-        ' the tree should have one top-level node.
+        ' Every top-level node becomes an element, and XmlWriter rejects a second root. With
+        ' node elements, several top-level nodes are therefore written inside one container
+        ' element (xmlElementName & "s"), which loadXml passes over like any other element.
+        Dim isContainer As Boolean = aboolIsSpecified AndAlso MyBase.Nodes.Count > 1
         Dim writer As XmlWriter = XmlWriter.Create(astrFilename, xmlSetting)
         Try
+            If isContainer Then writer.WriteStartElement(Me.xmlElementName & "s")
             saveNodes(astrFilename, writer, MyBase.Nodes, aboolIsSpecified, boolIsWirteVal)
+            If isContainer Then writer.WriteEndElement()
         Finally
             writer.Close()
         End Try

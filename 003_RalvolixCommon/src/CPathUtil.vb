@@ -68,13 +68,12 @@ Public NotInheritable Class CPathUtil
             'ベースパスの末尾に"パス区切り文字(半角:\)"を付与し、ディレクトリを表すURIとする。
             astrBasePath += Path.DirectorySeparatorChar
         End If
-        'ベースパスを基点とする Uri オブジェクトを生成
-        Dim mimgBaseUri As New Uri(astrBasePath)
-        'ベースパスを基点とした絶対 Uri を生成
-        Dim mimgRes As New Uri(mimgBaseUri, astrRelativePath)
+        'ベースパスのフォルダを基点として結合する（Uri と同じく、末尾が区切り文字でないベースは親フォルダを基点とする）
+        '"#" や "%" を URI の記号として読まないよう、Uri ではなくパスとして結合する
+        Dim mstrBaseFolder As String = Path.GetDirectoryName(astrBasePath)
 
-        'フォルダパスを返す為、ローカルパスを返す
-        Return mimgRes.LocalPath
+        'フォルダパスを返す為、フルパスを返す
+        Return Path.GetFullPath(Path.Combine(If(mstrBaseFolder, astrBasePath), astrRelativePath))
     End Function
 
     ''' <summary>
@@ -113,8 +112,8 @@ Public NotInheritable Class CPathUtil
         '相対パスを取得
         mimgRes = mimgBaseUri.MakeRelativeUri(mimgAbsoluteUri).ToString
 
-        'URIエスケープ文字列をなしにする為、デコード後、置換を行い返す。
-        Return HttpUtility.UrlDecode(mimgRes).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
+        'URIエスケープ文字列をなしにする為、デコード（"+" はそのまま）後、置換を行い返す。
+        Return Uri.UnescapeDataString(mimgRes).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
     End Function
 
 End Class
