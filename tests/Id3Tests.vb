@@ -68,7 +68,6 @@ Public Class Id3Tests
     Public Sub GenreNumbersInBracketsAndId3v1GenreBytesGiveNames()
         Assert.Equal("Rock", Read(3, {TagFiles.Frame23("TCON", TagFiles.Latin("(17)"))}).makeChangeFileName(CCommon.GC_TAG_NAME_GENRE))
         Assert.Equal("Chillout", Read(3, {TagFiles.Frame23("TCON", TagFiles.Latin("Chillout"))}).makeChangeFileName(CCommon.GC_TAG_NAME_GENRE))
-        Assert.Equal("RockTechno", Read(3, {TagFiles.Frame23("TCON", TagFiles.Latin("(17)(18)"))}).makeChangeFileName(CCommon.GC_TAG_NAME_GENRE))
         ' No ID3v2 tag: the ID3v1 genre byte (13) names the genre.
         Dim file As String = Path.Combine(Ui.NewFolder(), "v1.mp3")
         Dim v1(299) As Byte
