@@ -42,6 +42,21 @@ Public Class CID3
     End Property
 
     ''' <summary>
+    ''' ID3v1 の位置（ファイル末尾 128 バイト）を _buffer に読み込む。128 バイト以下のファイルは読まずに False を返す
+    ''' （長さを先に確かめるので、ReadByte が -1 を返して Convert.ToByte が失敗することはない）
+    ''' </summary>
+    Private Function readID3v1Block(ByVal fs As FileStream) As Boolean
+        If fs.Length <= 128 Then
+            Return False
+        End If
+        fs.Seek(-128, SeekOrigin.End)
+        For index As Integer = 0 To 127
+            _buffer(index) = Convert.ToByte(fs.ReadByte)
+        Next index
+        Return True
+    End Function
+
+    ''' <summary>
     ''' ID3情報を読み込む
     ''' </summary>
     ''' <remarks>タグがない場合はFalse</remarks>
@@ -52,18 +67,11 @@ Public Class CID3
                 Dim id3BeginStr(2) As Byte
 
                 'ID3情報があるか読み込む（ID3v1）
-                If fs.Length <= 128 Then
+                If Not readID3v1Block(fs) Then
                     ' A file of 128 bytes or fewer is reported as untagged before the ID3v2 header
                     ' is checked.
                     Return False
                 End If
-
-                ' ID3v1 sits in the last 128 bytes. The length check above keeps ReadByte from
-                ' returning -1, which Convert.ToByte would reject.
-                fs.Seek(-128, SeekOrigin.End)
-                For index As Integer = 0 To 127
-                    _buffer(index) = Convert.ToByte(fs.ReadByte)
-                Next index
 
                 'ID3v2関連の読み込み
                 fs.Seek(0, SeekOrigin.Begin)
@@ -174,25 +182,15 @@ Public Class CID3
                                     '後ろの4フレームは再書き込みをかける
 
                                     'ID3情報があるか読み込む
-                                    If fs.Length <= 128 Then
+                                    If Not readID3v1Block(fs) Then
                                         result = False
-                                    Else
-                                        fs.Seek(-128, SeekOrigin.End)
-                                        For index As Integer = 0 To 127
-                                            _buffer(index) = Convert.ToByte(fs.ReadByte)
-                                        Next index
                                     End If
                                 End If
                             End If
                         Else
                             '新規ID3v2を書き込むケース（ID3v2 が読めない場合も、末尾の ID3v1 のタイトルを書き込む）
-                            If fs.Length <= 128 Then
+                            If Not readID3v1Block(fs) Then
                                 result = False
-                            Else
-                                fs.Seek(-128, SeekOrigin.End)
-                                For index As Integer = 0 To 127
-                                    _buffer(index) = Convert.ToByte(fs.ReadByte)
-                                Next index
                             End If
                         End If
 
@@ -201,13 +199,8 @@ Public Class CID3
                     'ID3v2なしの場合
                     'ID3v1のタイトルを書き込む（もともと書かれていなかった場合は新しいタグを書く）
                     'ID3情報があるか読み込む
-                    If fs.Length <= 128 Then
+                    If Not readID3v1Block(fs) Then
                         result = False
-                    Else
-                        fs.Seek(-128, SeekOrigin.End)
-                        For index As Integer = 0 To 127
-                            _buffer(index) = Convert.ToByte(fs.ReadByte)
-                        Next index
                     End If
                 End If
 

@@ -864,7 +864,7 @@ Public Class CID3v2
         'Year
         ' 2.4 replaced the year frame with the recording time frame TDRC.
         If Me._tagHeader.version = 4 AndAlso Not Me._frameTable.ContainsKey(strYearFrameID) Then strYearFrameID = "TDRC"
-        If Me._frameTable.ContainsKey(strYearFrameID) OrElse (Me._tagHeader.version = 4 AndAlso Me._frameTable.ContainsKey("TDRC")) Then
+        If Me._frameTable.ContainsKey(strYearFrameID) Then
 
             Dim frameData As List(Of Byte) = CType(Me._frameTable.Item(strYearFrameID), List(Of Byte))
             Dim textEncode As Encoding = Nothing
