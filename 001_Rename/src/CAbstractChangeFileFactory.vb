@@ -9,8 +9,7 @@ Public MustInherit Class CAbstractChangeFileFactory
     ''' </summary>
     Public Function create(ByVal owner As CCommon.GE_TAB_INDEX) As CRenameParent
         ' Callers always go through create, and createProduct decides which object comes back.
-        Dim renameParent As CRenameParent = createProduct(owner)
-        Return renameParent
+        Return createProduct(owner)
     End Function
 #End Region
 
@@ -41,7 +40,7 @@ Public Class CChangeFileFactory
     ''' ファイルを返す
     ''' </summary>
     Protected Overrides Function createProduct(ByVal owner As CCommon.GE_TAB_INDEX) As CRenameParent
-        Dim renameParant As CRenameParent = Nothing
+        Dim renameParent As CRenameParent = Nothing
         Select Case owner
             Case CCommon.GE_TAB_INDEX.OTHER
                 ' The OTHER tab gets one CRenameParent per factory, created on the first request
@@ -49,26 +48,26 @@ Public Class CChangeFileFactory
                 If _parent Is Nothing Then
                     _parent = New CRenameParent
                 End If
-                renameParant = _parent
+                renameParent = _parent
             Case CCommon.GE_TAB_INDEX.CHANGE_NAME
                 ' Every other tab gets the shared singleton of its rename class, the same object
                 ' for all factories.
-                renameParant = CChangeFileName.instance
+                renameParent = CChangeFileName.instance
             Case CCommon.GE_TAB_INDEX.REPLACE
-                renameParant = CReplaceFileName.instance
+                renameParent = CReplaceFileName.instance
             Case CCommon.GE_TAB_INDEX.INSERT
-                renameParant = CInsertFileName.instance
+                renameParent = CInsertFileName.instance
             Case CCommon.GE_TAB_INDEX.DELETE
-                renameParant = CDeleteFileName.instance
+                renameParent = CDeleteFileName.instance
             Case CCommon.GE_TAB_INDEX.SEQUENCE
-                renameParant = CSequenceFileName.instance
+                renameParent = CSequenceFileName.instance
             Case CCommon.GE_TAB_INDEX.ATTRIBUTES
-                renameParant = CAttributesFileName.instance
+                renameParent = CAttributesFileName.instance
             Case CCommon.GE_TAB_INDEX.TAG
-                renameParant = CChangeTagInfo.instance
+                renameParent = CChangeTagInfo.instance
         End Select
         ' A tab value not listed here returns Nothing.
-        Return renameParant
+        Return renameParent
     End Function
 #End Region
 

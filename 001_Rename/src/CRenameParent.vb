@@ -455,7 +455,7 @@ Public Class CRenameParent
         ' exist are skipped without a log entry, and each tab returns a single isComplete result.
         Dim filePath As String = String.Empty
 
-        Dim isReadOnliy As Boolean = False
+        Dim isReadOnly As Boolean = False
         Dim itm As ListViewItem = Nothing
 
         '---------------------------------------------
@@ -474,63 +474,63 @@ Public Class CRenameParent
                 ' Besides reporting the flag, checkReadOnly clears read-only so the timestamps
                 ' below can be written. The flag is put back before the attribute values are
                 ' restored.
-                isReadOnliy = checkReadOnly(filePath)
+                isReadOnly = checkReadOnly(filePath)
 
-                Dim dt As Date
-                Dim dtBtoC As Date
+                Dim afterTime As Date
+                Dim beforeTime As Date
 
                 '---------------------------------------------
                 '作成時刻
-                dtBtoC = CType(row(GC_COL_NAME_BEFORE_CREATE_TIME), Date)
-                dt = CType(row(GC_COL_NAME_AFTER_CREATE_TIME), Date)
+                beforeTime = CType(row(GC_COL_NAME_BEFORE_CREATE_TIME), Date)
+                afterTime = CType(row(GC_COL_NAME_AFTER_CREATE_TIME), Date)
                 ' A timestamp is only written, logged and repainted when the change actually
                 ' altered it.
-                If Not dtBtoC.Equals(dt) Then
-                    IO.File.SetCreationTime(filePath, dtBtoC)
-                    logWriteFileTime(filePath, dt, dtBtoC, "作成日時", True)
+                If Not beforeTime.Equals(afterTime) Then
+                    IO.File.SetCreationTime(filePath, beforeTime)
+                    logWriteFileTime(filePath, afterTime, beforeTime, "作成日時", True)
 
                     If Not itm Is Nothing Then
                         itm.UseItemStyleForSubItems = False
                         ' Columns 4, 5 and 6 show creation, last write and last access time;
                         ' column 7 shows the attribute markers.
                         itm.SubItems(4).ForeColor = GC_UNDO_FORE_COLOR
-                        itm.SubItems(4).Text = dtBtoC.ToString("yyyy/MM/dd HH:mm:ss")
+                        itm.SubItems(4).Text = beforeTime.ToString("yyyy/MM/dd HH:mm:ss")
                     End If
                 End If
 
                 '---------------------------------------------
                 '更新時刻
-                dtBtoC = CType(row(GC_COL_NAME_BEFORE_UPDATE_TIME), Date)
-                dt = CType(row(GC_COL_NAME_AFTER_UPDATE_TIME), Date)
-                If Not dtBtoC.Equals(dt) Then
-                    IO.File.SetLastWriteTime(filePath, dtBtoC)
-                    logWriteFileTime(filePath, dt, dtBtoC, "更新日時", True)
+                beforeTime = CType(row(GC_COL_NAME_BEFORE_UPDATE_TIME), Date)
+                afterTime = CType(row(GC_COL_NAME_AFTER_UPDATE_TIME), Date)
+                If Not beforeTime.Equals(afterTime) Then
+                    IO.File.SetLastWriteTime(filePath, beforeTime)
+                    logWriteFileTime(filePath, afterTime, beforeTime, "更新日時", True)
 
                     If Not itm Is Nothing Then
                         itm.UseItemStyleForSubItems = False
                         itm.SubItems(5).ForeColor = GC_UNDO_FORE_COLOR
-                        itm.SubItems(5).Text = dtBtoC.ToString("yyyy/MM/dd HH:mm:ss")
+                        itm.SubItems(5).Text = beforeTime.ToString("yyyy/MM/dd HH:mm:ss")
                     End If
                 End If
 
                 '---------------------------------------------
                 'アクセス時刻
-                dtBtoC = CType(row(GC_COL_NAME_BEFORE_ACCESS_TIME), Date)
-                dt = CType(row(GC_COL_NAME_AFTER_ACCESS_TIME), Date)
-                If Not dtBtoC.Equals(dt) Then
-                    IO.File.SetLastAccessTime(filePath, dtBtoC)
-                    logWriteFileTime(filePath, dt, dtBtoC, "アクセス日時", True)
+                beforeTime = CType(row(GC_COL_NAME_BEFORE_ACCESS_TIME), Date)
+                afterTime = CType(row(GC_COL_NAME_AFTER_ACCESS_TIME), Date)
+                If Not beforeTime.Equals(afterTime) Then
+                    IO.File.SetLastAccessTime(filePath, beforeTime)
+                    logWriteFileTime(filePath, afterTime, beforeTime, "アクセス日時", True)
 
                     If Not itm Is Nothing Then
                         itm.UseItemStyleForSubItems = False
                         itm.SubItems(6).ForeColor = GC_UNDO_FORE_COLOR
-                        itm.SubItems(6).Text = dtBtoC.ToString("yyyy/MM/dd HH:mm:ss")
+                        itm.SubItems(6).Text = beforeTime.ToString("yyyy/MM/dd HH:mm:ss")
                     End If
                 End If
 
                 ' Restoring read-only here, before the attribute rows, makes the read-only
                 ' comparison below start from the file's state after the change.
-                If isReadOnliy = True Then
+                If isReadOnly = True Then
                     IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
                 End If
 
@@ -541,15 +541,15 @@ Public Class CRenameParent
                 ' archive, system, hidden, with GC_ATTRIBUTES_ELSE for each one not set. It is
                 ' built from the before values whether or not that attribute changed, and replaces
                 ' the text of column 7 at the end.
-                Dim isReadOllyBtoC As Boolean
-                isReadOllyBtoC = CType(row(GC_COL_NAME_BEFORE_READ_ONLY), Boolean)
+                Dim beforeReadOnlyAttribute As Boolean
+                beforeReadOnlyAttribute = CType(row(GC_COL_NAME_BEFORE_READ_ONLY), Boolean)
 
-                Dim isBoolB2C As Boolean
+                Dim afterReadOnlyAttribute As Boolean
 
-                isBoolB2C = CType(row(GC_COL_NAME_AFTER_READ_ONLY), Boolean)
+                afterReadOnlyAttribute = CType(row(GC_COL_NAME_AFTER_READ_ONLY), Boolean)
 
-                If Not isReadOllyBtoC.Equals(isBoolB2C) Then
-                    If (isReadOllyBtoC = True) Then
+                If Not beforeReadOnlyAttribute.Equals(afterReadOnlyAttribute) Then
+                    If (beforeReadOnlyAttribute = True) Then
                         IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
                         attBeforChange.Append(GC_ATTRIBUTES_READ_ONLY)
                     Else
@@ -565,7 +565,7 @@ Public Class CRenameParent
                         itm.SubItems(7).ForeColor = GC_UNDO_FORE_COLOR
                     End If
                 Else
-                    If (isReadOllyBtoC = True) Then
+                    If (beforeReadOnlyAttribute = True) Then
                         attBeforChange.Append(GC_ATTRIBUTES_READ_ONLY)
                     Else
                         attBeforChange.Append(GC_ATTRIBUTES_ELSE)
@@ -574,15 +574,15 @@ Public Class CRenameParent
 
                 '--------------------------------------------------
                 'アーカイブ
-                Dim IsArchiveB As Boolean
-                IsArchiveB = CType(row(GC_COL_NAME_BEFORE_ARCHIVE), Boolean)
+                Dim beforeArchiveAttribute As Boolean
+                beforeArchiveAttribute = CType(row(GC_COL_NAME_BEFORE_ARCHIVE), Boolean)
 
-                Dim isArchiveC As Boolean
+                Dim afterArchiveAttribute As Boolean
 
-                isArchiveC = CType(row(GC_COL_NAME_AFTER_ARCHIVE), Boolean)
+                afterArchiveAttribute = CType(row(GC_COL_NAME_AFTER_ARCHIVE), Boolean)
 
-                If Not IsArchiveB.Equals(isArchiveC) Then
-                    If (IsArchiveB = True) Then
+                If Not beforeArchiveAttribute.Equals(afterArchiveAttribute) Then
+                    If (beforeArchiveAttribute = True) Then
                         IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.Archive)
                         attBeforChange.Append(GC_ATTRIBUTES_ARCHIVE)
                     Else
@@ -596,7 +596,7 @@ Public Class CRenameParent
                         itm.SubItems(7).ForeColor = GC_UNDO_FORE_COLOR
                     End If
                 Else
-                    If (IsArchiveB = True) Then
+                    If (beforeArchiveAttribute = True) Then
                         attBeforChange.Append(GC_ATTRIBUTES_ARCHIVE)
                     Else
                         attBeforChange.Append(GC_ATTRIBUTES_ELSE)
@@ -605,13 +605,13 @@ Public Class CRenameParent
 
                 '--------------------------------------------------
                 'システム
-                Dim isSystemB As Boolean
-                isSystemB = CType(row(GC_COL_NAME_BEFORE_SYSTEM), Boolean)
-                Dim isSystemC As Boolean
-                isSystemC = CType(row(GC_COL_NAME_AFTER_SYSTEM), Boolean)
+                Dim beforeSystemAttribute As Boolean
+                beforeSystemAttribute = CType(row(GC_COL_NAME_BEFORE_SYSTEM), Boolean)
+                Dim afterSystemAttribute As Boolean
+                afterSystemAttribute = CType(row(GC_COL_NAME_AFTER_SYSTEM), Boolean)
 
-                If Not isSystemB.Equals(isSystemC) Then
-                    If (isSystemB = True) Then
+                If Not beforeSystemAttribute.Equals(afterSystemAttribute) Then
+                    If (beforeSystemAttribute = True) Then
                         IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.System)
                         attBeforChange.Append(GC_ATTRIBUTES_SYSTEM)
                     Else
@@ -625,7 +625,7 @@ Public Class CRenameParent
                         itm.SubItems(7).ForeColor = GC_UNDO_FORE_COLOR
                     End If
                 Else
-                    If (isSystemB = True) Then
+                    If (beforeSystemAttribute = True) Then
                         attBeforChange.Append(GC_ATTRIBUTES_SYSTEM)
                     Else
                         attBeforChange.Append(GC_ATTRIBUTES_ELSE)
@@ -634,13 +634,13 @@ Public Class CRenameParent
 
                 '--------------------------------------------------
                 '隠し
-                Dim isHiddenB As Boolean
-                isHiddenB = CType(row(GC_COL_NAME_BEFORE_HIDDEN), Boolean)
-                Dim isHiddenC As Boolean
-                isHiddenC = CType(row(GC_COL_NAME_AFTER_HIDDEN), Boolean)
+                Dim beforeHiddenAttribute As Boolean
+                beforeHiddenAttribute = CType(row(GC_COL_NAME_BEFORE_HIDDEN), Boolean)
+                Dim afterHiddenAttribute As Boolean
+                afterHiddenAttribute = CType(row(GC_COL_NAME_AFTER_HIDDEN), Boolean)
 
-                If Not isHiddenB.Equals(isHiddenC) Then
-                    If (isHiddenB = True) Then
+                If Not beforeHiddenAttribute.Equals(afterHiddenAttribute) Then
+                    If (beforeHiddenAttribute = True) Then
                         IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.Hidden)
                         attBeforChange.Append(GC_ATTRIBUTES_HIDDEN)
                     Else
@@ -654,7 +654,7 @@ Public Class CRenameParent
                         itm.SubItems(7).ForeColor = GC_UNDO_FORE_COLOR
                     End If
                 Else
-                    If (isHiddenB = True) Then
+                    If (beforeHiddenAttribute = True) Then
                         attBeforChange.Append(GC_ATTRIBUTES_HIDDEN)
                     Else
                         attBeforChange.Append(GC_ATTRIBUTES_ELSE)
@@ -693,14 +693,14 @@ Public Class CRenameParent
                 End If
 
                 '読み取り専用属性
-                isReadOnliy = checkReadOnly(filePath)
+                isReadOnly = checkReadOnly(filePath)
 
                 Dim mp3 As New CID3(filePath)
 
                 ' A failed tag write skips the file with no log entry. A batch where every write
                 ' fails therefore ends in the warning.
                 If Not mp3.writeID3(beforeTitle) Then
-                    If isReadOnliy = True Then
+                    If isReadOnly = True Then
                         IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
                     End If
                     Continue For
@@ -709,7 +709,7 @@ Public Class CRenameParent
                 logWriteTagInfo(filePath, afterTitle, beforeTitle, True)
 
                 ' Puts back the read-only flag that checkReadOnly cleared above.
-                If isReadOnliy = True Then
+                If isReadOnly = True Then
                     IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
                 End If
 

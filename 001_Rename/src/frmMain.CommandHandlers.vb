@@ -221,11 +221,11 @@ Partial Public Class frmMain
 
         ErrorProvider.Clear()
         Select Case Me.tabControl.SelectedIndex
-            Case PanelIndex.PANEL_SORT
+            Case CCommon.GE_TAB_INDEX.ATTRIBUTES
                 btnExecConf.Enabled = False
                 tsmExecConfMain.Enabled = False
                 tsmExecConfTool.Enabled = False
-            Case PanelIndex.PANEL_RENBAN
+            Case CCommon.GE_TAB_INDEX.TAG
                 ' Tag-from-name has no execute step here, so it is disabled like the sort tab.
                 If rbtTagFromName.Checked Then
                     btnExecConf.Enabled = False

@@ -273,7 +273,7 @@ Partial Public Class frmMain
                         Object.ReferenceEquals(sender, tsmExecRenameMain) OrElse _
                         Object.ReferenceEquals(sender, tsmExecRenameTool) Then
                     isNeedsLog = True
-                    If cmbTargetFile.SelectedIndex = 0 Then
+                    If cmbTargetFile.SelectedIndex = CCommon.GE_TARGET_FILE_CMB_INDEX.MP3 Then
                         If rbtTagFromName.Checked Then
                             memoStr = "MP3ファイルのタイトル変更中・・・"
                         Else
@@ -289,10 +289,10 @@ Partial Public Class frmMain
         End Select
 
         If isNeedsLog = True Then
-            If CType(tabControl.SelectedIndex, CCommon.GE_TAB_INDEX).Equals(CCommon.GE_TAB_INDEX.TAG) Then
+            If tabControl.SelectedIndex.Equals(CCommon.GE_TAB_INDEX.TAG) Then
                 ' Building MP3 titles from file names uses the frmTagInfo dialog instead of the
                 ' yes/no question. Cancel leaves every file untouched.
-                If cmbTargetFile.SelectedIndex.Equals(0) AndAlso rbtTagFromName.Checked Then
+                If cmbTargetFile.SelectedIndex.Equals(CCommon.GE_TARGET_FILE_CMB_INDEX.MP3) AndAlso rbtTagFromName.Checked Then
                     Dim changeNameList As New List(Of ListViewItem)
                     If rbtChangeSelectedFile.Checked Then
                         For Each item As ListViewItem In lstFileData.SelectedItems
@@ -383,8 +383,8 @@ execRename:
 
             Dim data As CChangeDataOperation = New CChangeDataOperation
             data.changeDataTable = changeFile.changeDataTable
-            If CType(tabControl.SelectedIndex, CCommon.GE_TAB_INDEX).Equals(CCommon.GE_TAB_INDEX.TAG) Then
-                If cmbTargetFile.SelectedIndex.Equals(0) AndAlso rbtTagFromName.Checked Then
+            If tabControl.SelectedIndex.Equals(CCommon.GE_TAB_INDEX.TAG) Then
+                If cmbTargetFile.SelectedIndex.Equals(CCommon.GE_TARGET_FILE_CMB_INDEX.MP3) AndAlso rbtTagFromName.Checked Then
                     ' Names-to-MP3-tag runs are recorded as TAG; every other tag-tab run is
                     ' recorded as CHANGE_NAME.
                     data.selectedTab = CCommon.GE_TAB_INDEX.TAG
@@ -548,18 +548,17 @@ execRename:
                     insert.isInsertPreset = False
                     insert.insertStr = txtInsert.Text
                 End If
-                ' 0 is top, 1 is bottom, 2 is position from top, 3 is position from bottom. Any
-                ' other index leaves all position flags False.
+                ' Any other index leaves all position flags False.
                 Select Case cmbInsertPos.SelectedIndex
-                    Case Is = 0
+                    Case ME_INSERT_POS_CMB_INDEX.INSERT_TOP
                         insert.isInsertTop = True
-                    Case Is = 1
+                    Case ME_INSERT_POS_CMB_INDEX.INSERT_BTM
                         insert.isInsertBtm = True
-                    Case Is = 2
+                    Case ME_INSERT_POS_CMB_INDEX.IN_TOP_POS
                         insert.isInsertPos = True
                         insert.isInTopPos = True
                         insert.insertPosNum = Integer.Parse(txtInsertPos.Text)
-                    Case Is = 3
+                    Case ME_INSERT_POS_CMB_INDEX.IN_BTM_POS
                         insert.isInsertPos = True
                         insert.isInBtmPos = True
                         insert.insertPosNum = Integer.Parse(txtInsertPos.Text)
@@ -610,12 +609,12 @@ execRename:
                 If rbtDelPos.Checked Then
                     del.isDelPos = rbtDelPos.Checked
                     del.delCnt = Integer.Parse(txtDelNum.Text)
-                    ' Indexes other than 0 and 1 leave both isDelTop and isDelBtm False.
+                    ' Any other index leaves both isDelTop and isDelBtm False.
                     Select Case cmbDelPos.SelectedIndex
-                        Case Is = 0
+                        Case ME_DEL_POS_CMB_INDEX.DEL_TOP
                             del.isDelTop = True
                             del.isDelBtm = False
-                        Case Is = 1
+                        Case ME_DEL_POS_CMB_INDEX.DEL_BTM
                             del.isDelTop = False
                             del.isDelBtm = True
                     End Select
@@ -669,10 +668,9 @@ execRename:
             Case CCommon.GE_TAB_INDEX.TAG
                 ' The old error is cleared first, so a name that is now valid shows no marker.
                 ErrorProvider.SetError(txtNameFromTag, "")
-                ' A name pattern is required when names are built from tags or when target index 1
-                ' is chosen.
+                ' A name pattern is required when names are built from tags or when Exif is chosen.
                 If rbtNameFromTag.Checked OrElse _
-                        cmbTargetFile.SelectedIndex.Equals(1) Then
+                        cmbTargetFile.SelectedIndex.Equals(CCommon.GE_TARGET_FILE_CMB_INDEX.EXIF) Then
                     If String.IsNullOrEmpty(txtNameFromTag.Text.ToUpper()) Then
                         ErrorProvider.SetError(txtNameFromTag, MC_sMSG_ERR_CHANGENAME_NULL)
                         showErrorMessage(MC_sMSG_ERR_CHANGENAME_NULL)

@@ -361,13 +361,12 @@ Partial Public Class frmMain
     ''' Comboboxのチェック状態によって、コントロールの表示状態を切り替える
     ''' </summary>
     Private Sub ScreenControlForCombobox(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbInsertPos.SelectedIndexChanged, cmbTargetFile.SelectedIndexChanged
-        Dim select_flag As Boolean = True
-        Select Case select_flag
+        Select Case True
             Case sender Is cmbInsertPos
                 Select Case cmbInsertPos.SelectedIndex
-                    ' Only indexes 2 and 3 take a typed position, so the position box is shown
-                    ' just for them.
-                    Case 2, 3
+                    ' Only the two position choices take a typed position, so the position box
+                    ' is shown just for them.
+                    Case ME_INSERT_POS_CMB_INDEX.IN_TOP_POS, ME_INSERT_POS_CMB_INDEX.IN_BTM_POS
                         Me.txtInsertPos.Visible = True
                         lblInsertPos.Visible = True
                     Case Else
@@ -376,7 +375,7 @@ Partial Public Class frmMain
                 End Select
             Case sender Is cmbTargetFile
                 Select Case cmbTargetFile.SelectedIndex
-                    Case Is = 0
+                    Case CCommon.GE_TARGET_FILE_CMB_INDEX.MP3
                         Me.cmbTagInfo.SuspendLayout()
 
                         ' 種類選択Comboboxのクリア
@@ -402,7 +401,7 @@ Partial Public Class frmMain
                         Me.chkBuckUp.Visible = True
                         Me.grpTagFromName.Visible = True
 
-                    Case Is = 1
+                    Case CCommon.GE_TARGET_FILE_CMB_INDEX.EXIF
                         Me.cmbTagInfo.SuspendLayout()
 
                         ' 種類選択Comboboxのクリア

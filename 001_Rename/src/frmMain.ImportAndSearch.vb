@@ -17,15 +17,15 @@ Partial Public Class frmMain
         ' フォーム
         Me.SuspendLayout()
 
-        Dim set1 As My.MySettings = My.Settings
+        Dim settings As My.MySettings = My.Settings
 
         ' フォームコントロール
         changeFontInControls(Me)
         ' Status strip labels are ToolStripItems, not Controls, so the recursive walk does not
         ' reach them.
-        tssLblMemo.Font = set1.formFont
-        tssLblSelectedFile.Font = set1.formFont
-        tssLblAllFile.Font = set1.formFont
+        tssLblMemo.Font = settings.formFont
+        tssLblSelectedFile.Font = settings.formFont
+        tssLblAllFile.Font = settings.formFont
 
         ' リストビュー
         lstFileData.SuspendLayout()
@@ -52,12 +52,12 @@ Partial Public Class frmMain
         ' Assigning Color.Empty first makes the next assignment a real change, even when the
         ' setting equals the current colour, so the list repaints.
         lstFileData.BackColor = Color.Empty
-        lstFileData.BackColor = set1.listBackColor
+        lstFileData.BackColor = settings.listBackColor
 
         lstFileData.ResumeLayout(False)
 
         ' 設定値の開放
-        set1 = Nothing
+        settings = Nothing
 
         Me.ResumeLayout(False)
 
@@ -428,15 +428,15 @@ Partial Public Class frmMain
             ' commands on. The listed tab states turn them off again.
             Select Case Me.tabControl.SelectedIndex
 
-                Case 5
+                Case CCommon.GE_TAB_INDEX.ATTRIBUTES
 
                     Me.btnExecConf.Enabled = False
                     Me.tsmExecConfMain.Enabled = False
                     Me.tsmExecConfTool.Enabled = False
 
-                Case 6
+                Case CCommon.GE_TAB_INDEX.TAG
 
-                    If (Me.cmbTargetFile.SelectedIndex.Equals(0) AndAlso _
+                    If (Me.cmbTargetFile.SelectedIndex.Equals(CCommon.GE_TARGET_FILE_CMB_INDEX.MP3) AndAlso _
                         Me.rbtTagFromName.Checked) Then
                         Me.btnExecConf.Enabled = False
                         Me.tsmExecConfMain.Enabled = False
@@ -575,8 +575,7 @@ Partial Public Class frmMain
         If rootLayered = 0 Then
             Return fileLayer
         Else
-            Dim tmpRootFileLayer As Integer = fileLayer - rootLayered
-            Return tmpRootFileLayer
+            Return fileLayer - rootLayered
         End If
 
     End Function
@@ -626,15 +625,15 @@ Partial Public Class frmMain
 
             Select Case Me.tabControl.SelectedIndex
 
-                Case 5
+                Case CCommon.GE_TAB_INDEX.ATTRIBUTES
 
                     Me.btnExecConf.Enabled = False
                     Me.tsmExecConfMain.Enabled = False
                     Me.tsmExecConfTool.Enabled = False
 
-                Case 6
+                Case CCommon.GE_TAB_INDEX.TAG
 
-                    If (Me.cmbTargetFile.SelectedIndex.Equals(0) AndAlso _
+                    If (Me.cmbTargetFile.SelectedIndex.Equals(CCommon.GE_TARGET_FILE_CMB_INDEX.MP3) AndAlso _
                         Me.rbtTagFromName.Checked) Then
                         Me.btnExecConf.Enabled = False
                         Me.tsmExecConfMain.Enabled = False
@@ -787,9 +786,9 @@ Partial Public Class frmMain
                                    ByRef lvItm As ListViewItem)
 
         Dim searchFix As System.Text.StringBuilder = Nothing
-        Dim extension2 As System.Text.StringBuilder = Nothing
-        Dim searchFix2 As String = String.Empty
-        Dim extension3 As String = String.Empty
+        Dim extensionBuilder As System.Text.StringBuilder = Nothing
+        Dim searchPattern As String = String.Empty
+        Dim extensionPattern As String = String.Empty
         Dim isNotThere As Boolean = False
 
         ' 絞り込みすべきか調べる。
@@ -809,20 +808,20 @@ Partial Public Class frmMain
                     searchFix.Append(searchString)
                     searchFix.Append("*")
                     ' 曖昧検索の場合
-                    searchFix2 = searchFix.ToString()
+                    searchPattern = searchFix.ToString()
                 End If
 
                 Select Case True
                     Case extensionStringComma Is Nothing
                         ' 拡張子なしの場合
-                        If Not lvItm.Text.ToUpper() Like searchFix2 Then
+                        If Not lvItm.Text.ToUpper() Like searchPattern Then
                             ' 【曖昧検索】ファイルリストの選択しているファイルからファイル名を取得
                             ' 検索文字列にマッチしないなら、選択アイテムを絞り込む
                             Me.lstFileData.Items.Remove(lvItm)
                         End If
-                    ' searchFix2 is empty only when searchString is null or empty. The items
+                    ' searchPattern is empty only when searchString is null or empty. The items
                     ' are then filtered by extension alone.
-                    Case String.IsNullOrEmpty(searchFix2)
+                    Case String.IsNullOrEmpty(searchPattern)
                         Dim st As String
                         ' 検索文字列なしの場合は拡張子のみで絞り込む。
                         For Each st In extensionStringComma
@@ -830,12 +829,12 @@ Partial Public Class frmMain
                             ' Each entry gets a trailing "*": ".JP" becomes ".JP*" and matches
                             ' ".JPG" and ".JPEG". An empty entry becomes "*" and keeps every
                             ' item.
-                            extension2 = New System.Text.StringBuilder()
-                            extension2.Append(st)
-                            extension2.Append("*")
-                            extension3 = extension2.ToString()
+                            extensionBuilder = New System.Text.StringBuilder()
+                            extensionBuilder.Append(st)
+                            extensionBuilder.Append("*")
+                            extensionPattern = extensionBuilder.ToString()
 
-                            If Not lvItm.SubItems(1).Text.ToUpper() Like extension3 Then
+                            If Not lvItm.SubItems(1).Text.ToUpper() Like extensionPattern Then
                                 ' コンマにて比較
                                 isNotThere = True
                             Else
@@ -855,16 +854,16 @@ Partial Public Class frmMain
                         ' 拡張子、検索文字列ありの場合
                         For Each st In extensionStringComma
 
-                            extension2 = New System.Text.StringBuilder()
-                            extension2.Append(st)
-                            extension2.Append("*")
-                            extension3 = extension2.ToString()
+                            extensionBuilder = New System.Text.StringBuilder()
+                            extensionBuilder.Append(st)
+                            extensionBuilder.Append("*")
+                            extensionPattern = extensionBuilder.ToString()
 
                             ' The name test does not depend on st. An item stays only if its
                             ' name matches and its SubItems(1) text matches at least one
                             ' entry.
-                            If Not lvItm.Text.ToUpper() Like searchFix2 OrElse _
-                                Not lvItm.SubItems(1).Text.ToUpper() Like extension3 Then
+                            If Not lvItm.Text.ToUpper() Like searchPattern OrElse _
+                                Not lvItm.SubItems(1).Text.ToUpper() Like extensionPattern Then
                                 ' コンマにて比較
                                 isNotThere = True
                             Else
@@ -949,11 +948,11 @@ Partial Public Class frmMain
                 searchFix.Append(searchString)
                 searchFix.Append("*")
                 ' 曖昧検索の場合
-                searchFix2 = searchFix.ToString()
+                searchPattern = searchFix.ToString()
 
                 ' In new-name mode, selected items always stay. Only unselected items that
                 ' fail the match are removed.
-                If Not lvItm.Text.ToUpper() Like searchFix2 Then
+                If Not lvItm.Text.ToUpper() Like searchPattern Then
                     ' 【曖昧検索】ファイルリストの選択しているファイルからファイル名を取得
                     ' 検索文字列にマッチしないなら、選択アイテムを絞り込む
                     ' かつ、選択されていない場合

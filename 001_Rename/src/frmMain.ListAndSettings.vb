@@ -98,12 +98,12 @@ Partial Public Class frmMain
                 ' On the tag-change tab, and on the tag-name tab in MP3 tag-from-name mode, the
                 ' confirm-execute commands are switched off after a drop. Other tabs keep their
                 ' state.
-                Case TI_CHANGE_TAG
+                Case CCommon.GE_TAB_INDEX.ATTRIBUTES
                     btnExecConf.Enabled = False
                     tsmExecConfMain.Enabled = False
                     tsmExecConfTool.Enabled = False
-                Case TI_TAG_NAME
-                    If cmbTargetFile.SelectedIndex.Equals(CI_TARGET_MP3) Then
+                Case CCommon.GE_TAB_INDEX.TAG
+                    If cmbTargetFile.SelectedIndex.Equals(CCommon.GE_TARGET_FILE_CMB_INDEX.MP3) Then
                         If rbtTagFromName.Checked Then
                             btnExecConf.Enabled = False
                             tsmExecConfMain.Enabled = False
@@ -366,20 +366,20 @@ Partial Public Class frmMain
         Select Case conf.selectTabIndex
             ' Only the seven known tab indices are applied. Any other stored value leaves the
             ' designer's tab selected.
-            Case TI_TEXT_CONVERT
-                Me.tabControl.SelectedIndex = TI_TEXT_CONVERT
-            Case TI_STR_INSERT
-                Me.tabControl.SelectedIndex = TI_STR_INSERT
-            Case TI_STR_REMOVE
-                Me.tabControl.SelectedIndex = TI_STR_REMOVE
-            Case TI_SEQ_DISP
-                Me.tabControl.SelectedIndex = TI_SEQ_DISP
-            Case TI_DATE_CHANGE
-                Me.tabControl.SelectedIndex = TI_DATE_CHANGE
-            Case TI_CHANGE_TAG
-                Me.tabControl.SelectedIndex = TI_CHANGE_TAG
-            Case TI_TAG_NAME
-                Me.tabControl.SelectedIndex = TI_TAG_NAME
+            Case CCommon.GE_TAB_INDEX.CHANGE_NAME
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.CHANGE_NAME
+            Case CCommon.GE_TAB_INDEX.REPLACE
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.REPLACE
+            Case CCommon.GE_TAB_INDEX.INSERT
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.INSERT
+            Case CCommon.GE_TAB_INDEX.DELETE
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.DELETE
+            Case CCommon.GE_TAB_INDEX.SEQUENCE
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.SEQUENCE
+            Case CCommon.GE_TAB_INDEX.ATTRIBUTES
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.ATTRIBUTES
+            Case CCommon.GE_TAB_INDEX.TAG
+                Me.tabControl.SelectedIndex = CCommon.GE_TAB_INDEX.TAG
         End Select
 
         '***************************************************************************
@@ -541,8 +541,8 @@ Partial Public Class frmMain
         Me.cmbTargetFile.SuspendLayout()
         Me.cmbTargetFile.Items.Clear()
         Me.cmbTargetFile.Items.AddRange(New String() {MC_TARGET_FILE_MP3, MC_TARGET_FILE_EXIF})
-        ' Index 0 is MP3 and 1 is Exif by this order. The CI_TARGET_MP3 comparisons below and in
-        ' the drop handler rely on it.
+        ' Index 0 is MP3 and 1 is Exif by this order, as CCommon.GE_TARGET_FILE_CMB_INDEX numbers
+        ' them. The comparisons below and in the drop handler rely on it.
         Me.cmbTargetFile.SelectedIndex = conf.targetFileIndex
         Me.cmbTargetFile.ResumeLayout(False)
 
@@ -560,7 +560,7 @@ Partial Public Class frmMain
         '変更対象選択 - ファイル名変更 - ファイル名変更ボタン
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-        If Me.cmbTargetFile.SelectedIndex = CI_TARGET_MP3 Then
+        If Me.cmbTargetFile.SelectedIndex = CCommon.GE_TARGET_FILE_CMB_INDEX.MP3 Then
             If conf.checkTagFromName = True Then
                 Me.rbtTagFromName.Checked = True
                 Me.chkBuckUp.Enabled = True
@@ -830,27 +830,27 @@ Partial Public Class frmMain
         '選択済みタブ
         Select Case Me.tabControl.SelectedIndex
             ' An unknown tab index leaves the previously saved value unchanged.
-            Case TI_TEXT_CONVERT
+            Case CCommon.GE_TAB_INDEX.CHANGE_NAME
                 conf.selectTabIndex = _
-                    TI_TEXT_CONVERT
-            Case TI_STR_INSERT
+                    CCommon.GE_TAB_INDEX.CHANGE_NAME
+            Case CCommon.GE_TAB_INDEX.REPLACE
                 conf.selectTabIndex = _
-                    TI_STR_INSERT
-            Case TI_STR_REMOVE
+                    CCommon.GE_TAB_INDEX.REPLACE
+            Case CCommon.GE_TAB_INDEX.INSERT
                 conf.selectTabIndex = _
-                    TI_STR_REMOVE
-            Case TI_SEQ_DISP
+                    CCommon.GE_TAB_INDEX.INSERT
+            Case CCommon.GE_TAB_INDEX.DELETE
                 conf.selectTabIndex = _
-                    TI_SEQ_DISP
-            Case TI_DATE_CHANGE
+                    CCommon.GE_TAB_INDEX.DELETE
+            Case CCommon.GE_TAB_INDEX.SEQUENCE
                 conf.selectTabIndex = _
-                TI_DATE_CHANGE
-            Case TI_CHANGE_TAG
+                CCommon.GE_TAB_INDEX.SEQUENCE
+            Case CCommon.GE_TAB_INDEX.ATTRIBUTES
                 conf.selectTabIndex = _
-                TI_CHANGE_TAG
-            Case TI_TAG_NAME
+                CCommon.GE_TAB_INDEX.ATTRIBUTES
+            Case CCommon.GE_TAB_INDEX.TAG
                 conf.selectTabIndex = _
-                TI_TAG_NAME
+                CCommon.GE_TAB_INDEX.TAG
         End Select
 
 

@@ -145,7 +145,7 @@ Partial Public Class frmMain
                 ' The title table is built only when the target combo is on item 0 and the tag is
                 ' taken from the name; any other choice on this tab records renames, like the
                 ' other tabs.
-                If cmbTargetFile.SelectedIndex = 0 AndAlso rbtTagFromName.Checked = True Then
+                If cmbTargetFile.SelectedIndex = CCommon.GE_TARGET_FILE_CMB_INDEX.MP3 AndAlso rbtTagFromName.Checked = True Then
 
                     colChangeFilePath2 = New DataColumn
                     colBeforeTitle = New DataColumn

@@ -188,20 +188,6 @@ Partial Public Class frmMain
     ''' </summary>
     Private Const WM_QUERYENDSESSION As Integer = &H11
 
-    ' タブのインデックス（CCommon.GE_TAB_INDEX の別名）
-    Private Const TI_TEXT_CONVERT As Integer = CCommon.GE_TAB_INDEX.CHANGE_NAME
-    Private Const TI_STR_INSERT As Integer = CCommon.GE_TAB_INDEX.REPLACE
-    Private Const TI_STR_REMOVE As Integer = CCommon.GE_TAB_INDEX.INSERT
-    Private Const TI_SEQ_DISP As Integer = CCommon.GE_TAB_INDEX.DELETE
-    Private Const TI_DATE_CHANGE As Integer = CCommon.GE_TAB_INDEX.SEQUENCE
-    Private Const TI_CHANGE_TAG As Integer = CCommon.GE_TAB_INDEX.ATTRIBUTES
-    Private Const TI_TAG_NAME As Integer = CCommon.GE_TAB_INDEX.TAG
-    Private Const CI_TARGET_MP3 As Integer = CCommon.GE_TARGET_FILE_CMB_INDEX.MP3
-    Private Enum PanelIndex As Integer
-        PANEL_SORT = CCommon.GE_TAB_INDEX.ATTRIBUTES
-        PANEL_RENBAN = CCommon.GE_TAB_INDEX.TAG
-    End Enum
-
 #End Region
 
 End Class
