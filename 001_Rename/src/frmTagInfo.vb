@@ -57,8 +57,9 @@ Public Class frmTagInfo
                                                             columnHeaderFile})
 
 
-        ' One comparer mode per column; upper bound 2 gives three entries for the three headers.
-        lstTagInfoData.columnComparermodes = New SortListView.SE_COMPARERMODE(2) {0, 0, 0}
+        ' One comparer mode per column, three entries for the three headers.
+        lstTagInfoData.columnComparermodes = New SortListView.SE_COMPARERMODE() _
+                            {SortListView.SE_COMPARERMODE.TYPE_STRING, SortListView.SE_COMPARERMODE.TYPE_STRING, SortListView.SE_COMPARERMODE.TYPE_STRING}
 
         listItems = New List(Of ListViewItem)()
         For Each item As ListViewItem In _tagInfoData
