@@ -289,23 +289,23 @@ Public Class NumericTextBox
 
 	Private Shared Function isValueRange(ByVal achrTarget As Char, ByVal astrText As String, ByVal adblMaxValue As Double, ByVal adblMinValue As Double) As Boolean
 		Dim ldblValue As Double = Nothing
-		Dim lstrNovTest As String = astrText & achrTarget.ToString
+		Dim lstrNewText As String = astrText & achrTarget.ToString
 
 		' Runs of dots collapse to one dot first. Text made only of dots passes as an
 		' unfinished entry.
-		lstrNovTest = Regex.Replace(lstrNovTest, "\.+", ".")
-		If Regex.IsMatch(lstrNovTest, "^\.+$") = True Then
+		lstrNewText = Regex.Replace(lstrNewText, "\.+", ".")
+		If Regex.IsMatch(lstrNewText, "^\.+$") = True Then
 			Return True
 		End If
 		' A minus sign anywhere counts as one leading minus, matching Validating, so "12-" is
 		' tested as -12. A lone "-" passes so a negative number can be started.
-		If lstrNovTest.Contains("-") = True Then
+		If lstrNewText.Contains("-") = True Then
 			' 全てのマイナス表示を削除
-			lstrNovTest = lstrNovTest.Trim.Replace("-", "")
-			If String.IsNullOrEmpty(lstrNovTest) = True Then
+			lstrNewText = lstrNewText.Trim.Replace("-", "")
+			If String.IsNullOrEmpty(lstrNewText) = True Then
 				Return True
 			End If
-			If CStringUtil.toNumeric("-" & lstrNovTest, ldblValue) = True Then
+			If CStringUtil.toNumeric("-" & lstrNewText, ldblValue) = True Then
 				' The bounds are inclusive. More digits only make a negative value smaller, so
 				' only the minimum can rule it out while it is being typed.
 				If adblMinValue <= ldblValue Then
@@ -313,7 +313,7 @@ Public Class NumericTextBox
 				End If
 			End If
 		Else
-			If CStringUtil.toNumeric(lstrNovTest, ldblValue) = True Then
+			If CStringUtil.toNumeric(lstrNewText, ldblValue) = True Then
 				' More digits only make a positive value larger, so only the maximum applies.
 				If ldblValue <= adblMaxValue Then
 					Return True
