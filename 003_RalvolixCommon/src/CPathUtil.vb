@@ -95,7 +95,7 @@ Public NotInheritable Class CPathUtil
                                          , ByVal astrBasePath As String) As String
 
         '変換後パス
-        Dim mimgRes As String
+        Dim mstrRes As String
 
         '変換対象のベースパスが存在する。
         'かつ、ディレクトリの末尾が"パス区切り文字(半角:\)" で終わっていない 。
@@ -105,15 +105,15 @@ Public NotInheritable Class CPathUtil
             astrBasePath += Path.DirectorySeparatorChar
         End If
         'ベースパスを基点とする Uri オブジェクトを生成
-        Dim mimgBaseUri As New Uri(astrBasePath)
+        Dim mobjBaseUri As New Uri(astrBasePath)
 
         'ベースパスを基点とした絶対 Uri を生成
-        Dim mimgAbsoluteUri As New Uri(mimgBaseUri, astrAbsolutePath)
+        Dim mobjAbsoluteUri As New Uri(mobjBaseUri, astrAbsolutePath)
         '相対パスを取得
-        mimgRes = mimgBaseUri.MakeRelativeUri(mimgAbsoluteUri).ToString
+        mstrRes = mobjBaseUri.MakeRelativeUri(mobjAbsoluteUri).ToString
 
         'URIエスケープ文字列をなしにする為、デコード（"+" はそのまま）後、置換を行い返す。
-        Return Uri.UnescapeDataString(mimgRes).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
+        Return Uri.UnescapeDataString(mstrRes).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
     End Function
 
 End Class
