@@ -58,25 +58,23 @@ Public Class CChangeTagInfo
                                 ' path throws and is reported through the catch below.
                                 System.IO.File.Copy(filePath, buckUpFilePath)
                             End If
+                            Dim isWritten As Boolean = id3.writeID3(lvitm.SubItems(0).Text)
+                            ' The read-only bit is put back once the write has been tried, whether
+                            ' or not it succeeded.
+                            If beChangeNormal = True Then
+                                System.IO.File.SetAttributes(filePath, _
+                                                        System.IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
+                            End If
                             ' If the tag cannot be written, the backup made for this attempt is
                             ' removed and the item counts as success.
-                            If id3.writeID3(lvitm.SubItems(0).Text) = False Then
+                            If isWritten = False Then
                                 If System.IO.File.Exists(buckUpFilePath) = True Then
                                     System.IO.File.Delete(buckUpFilePath)
-                                End If
-                                If beChangeNormal = True Then
-                                    System.IO.File.SetAttributes(filePath, _
-                                                            System.IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
                                 End If
                                 Return CCommon.GE_RETURN_CHANGE_FILE.RETURN_SUCCESS
                             End If
                             Me.saveChangeTagInfo(filePath, id3.title, lvitm.SubItems(0).Text)
                             Me.logWriteTagInfo(filePath, id3.title, lvitm.SubItems(0).Text, False)
-                            ' The read-only bit is put back only after the tag has been written.
-                            If beChangeNormal = True Then
-                                System.IO.File.SetAttributes(filePath, _
-                                                        System.IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
-                            End If
                         Else
                             ' A file whose tag cannot be read is skipped as success.
                             If id3.readID3 = False Then

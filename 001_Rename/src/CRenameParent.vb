@@ -699,16 +699,12 @@ Public Class CRenameParent
 
                 ' A failed tag write skips the file with no log entry. A batch where every write
                 ' fails therefore ends in the warning.
-                If Not mp3.writeID3(beforeTitle) Then
-                    If isReadOnly = True Then
-                        IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
-                    End If
-                    Continue For
+                If mp3.writeID3(beforeTitle) Then
+                    logWriteTagInfo(filePath, afterTitle, beforeTitle, True)
                 End If
 
-                logWriteTagInfo(filePath, afterTitle, beforeTitle, True)
-
-                ' Puts back the read-only flag that checkReadOnly cleared above.
+                ' Puts back the read-only flag that checkReadOnly cleared above, whether or not the
+                ' write succeeded.
                 If isReadOnly = True Then
                     IO.File.SetAttributes(filePath, IO.File.GetAttributes(filePath) Or IO.FileAttributes.ReadOnly)
                 End If
