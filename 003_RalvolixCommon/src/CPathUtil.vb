@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Web
 
 ''' <summary>
 ''' パスに関する汎用関数を提供するクラス。
